@@ -3750,4 +3750,54 @@ Partial Class Roborun
 
     End Sub
 
+    Friend WithEvents btnSaveToController As System.Windows.Forms.Button
+    Friend WithEvents btnLoadFromController As System.Windows.Forms.Button
+    Friend WithEvents btnLoadFromDisk As System.Windows.Forms.Button
+    Friend WithEvents btnSaveToDisk As System.Windows.Forms.Button
+    Friend WithEvents btnRestoreFactoryDefaults As System.Windows.Forms.Button
+    Friend WithEvents btnAddRemoveLock As System.Windows.Forms.Button
+    Friend WithEvents RadioButton85 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton86 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton87 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton88 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton89 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton90 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton91 As System.Windows.Forms.RadioButton
+    Friend WithEvents Button47 As System.Windows.Forms.Button
+    Friend WithEvents Button48 As System.Windows.Forms.Button
+    Friend WithEvents Button49 As System.Windows.Forms.Button
+    Friend WithEvents Button50 As System.Windows.Forms.Button
+    Friend WithEvents Button51 As System.Windows.Forms.Button
+    Friend WithEvents Button52 As System.Windows.Forms.Button
+    Friend WithEvents Button53 As System.Windows.Forms.Button
+    Friend WithEvents TextBox66 As System.Windows.Forms.TextBox
+    Friend WithEvents Button54 As System.Windows.Forms.Button
+    Friend WithEvents Button55 As System.Windows.Forms.Button
+    Friend WithEvents TextBox67 As System.Windows.Forms.TextBox
+    Friend WithEvents Button56 As System.Windows.Forms.Button
+    Friend WithEvents Button57 As System.Windows.Forms.Button
+    Friend WithEvents Button58 As System.Windows.Forms.Button
+    Friend WithEvents TrackBar7 As System.Windows.Forms.TrackBar
+    Friend WithEvents TrackBar8 As System.Windows.Forms.TrackBar
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents TextBox94 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox95 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox96 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox97 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox98 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox99 As System.Windows.Forms.TextBox
+    Friend WithEvents dlgLoadProfile As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents dlgSaveProfile As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents workerSaveToController As System.ComponentModel.BackgroundWorker
+    Friend WithEvents ilStop As System.Windows.Forms.ImageList
+    Friend WithEvents stripStatus As System.Windows.Forms.StatusStrip
+    Friend WithEvents workerLoadFromController As System.ComponentModel.BackgroundWorker
+    Friend WithEvents workerDownloadCode As System.ComponentModel.BackgroundWorker
+
 End Class

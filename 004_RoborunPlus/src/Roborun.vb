@@ -19,6 +19,11 @@ Partial Public Class Roborun
     Implements IRangeEditorSupport
 #Region "Members"
     Private maxLines As Integer = 200
+    ''' <summary>
+    ''' Shown before the firmware ID in the status strip, and stripped from it for profiles and the
+    ''' DFU loader.
+    ''' </summary>
+    Private Const firmwarePrefix As String = "Firmware: "
     Private isFormClosed As Boolean = False
 
     Private isUpdatingFirmware As Boolean = False
@@ -676,8 +681,8 @@ Partial Public Class Roborun
     Private WithEvents treeControlBoard As LidorSystems.IntegralUI.Lists.TreeView
     Friend WithEvents ctrlTrackSensorRun As TrackSensorRunControl
     Friend WithEvents tpFlowSensorRun As System.Windows.Forms.TabPage
-    Friend WithEvents ctrlFlowSensorRun As RunHelpers.FlowSensorRunControl
+    Friend WithEvents ctrlFlowSensorRun As FlowSensorRunControl
     Friend WithEvents tpAHRS As System.Windows.Forms.TabPage
-    Friend WithEvents ctrlAHRS As RunHelpers.AHRSRunControl
+    Friend WithEvents ctrlAHRS As AHRSRunControl
 
 End Class
