@@ -113,7 +113,7 @@ namespace RenriRel.DeviceEmulator
             ddl.DataSource = kvpList;
             ddl.ValueMember = "Value";
             ddl.DisplayMember = "Value";
-            ddl.SelectedItem = e;
+            ddl.SelectedValue = e.ToString("G");
         }
 
         void AppendLog(string text, LogType logType)
