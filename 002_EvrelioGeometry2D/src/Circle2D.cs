@@ -472,13 +472,13 @@ namespace Evrelio.Geometry2D
         Point2D intersection1 = new Point2D((topFraction + sqTimesSgn) / lengthSquared, (bottomFraction + sqTimesAbs) / lengthSquared) + cv;
         // Each root is kept only when its projection falls within the segment, so zero, one or two
         // points can remain.
-        if (segment.ContainsProjection(intersection1))
+        if (segment.ContainsProjection(intersection1, precision))
         {
           list.Add(intersection1);
         }
 
         Point2D intersection2 = new Point2D((topFraction - sqTimesSgn) / lengthSquared, (bottomFraction - sqTimesAbs) / lengthSquared) + cv;
-        if (segment.ContainsProjection(intersection2))
+        if (segment.ContainsProjection(intersection2, precision))
         {
           list.Add(intersection2);
         }

@@ -390,7 +390,7 @@ namespace Evrelio.Geometry2D
                                     // so a point exactly at the tolerance is not accepted.
                                     if (Transformer.ZoomToViewPort((point - pt).GetLength()) < Options.PointSnappingDistance)
                                     {
-                                        snappingInfo.SnappingType = snappingInfo.SnappingType | Point2DSnappingType.Horizontal;
+                                        snappingInfo.SnappingType = snappingInfo.SnappingType | Point2DSnappingType.Vertical;
                                         snappingInfo.TargetPoint = point;
                                         return snappingInfo;
                                     }
@@ -501,9 +501,9 @@ namespace Evrelio.Geometry2D
                         var sx = Math.Abs(startPoint.Value.Y - pt.Y);
                         var type = Point2DSnappingType.Horizontal;
                         var intersection = new Point2D(pt.X, startPoint.Value.Y);
-                        // Unlike the combined case, these single-axis checks compare a world
-                        // distance directly with the screen tolerance, without ZoomToViewPort.
-                        if (sx < Options.PointSnappingDistance)
+                        // As in the combined case, the world distance is turned into screen units
+                        // before it is compared with the screen tolerance.
+                        if (Transformer.ZoomToViewPort(sx) < Options.PointSnappingDistance)
                         {
                             snappingInfo.SnappingType = type;
                             snappingInfo.TargetPoint = intersection;
@@ -515,7 +515,7 @@ namespace Evrelio.Geometry2D
                         var sx = Math.Abs(startPoint.Value.X - pt.X);
                         var intersection = new Point2D(startPoint.Value.X, pt.Y);
                         var type = Point2DSnappingType.Vertical;
-                        if (sx < Options.PointSnappingDistance)
+                        if (Transformer.ZoomToViewPort(sx) < Options.PointSnappingDistance)
                         {
                             snappingInfo.SnappingType = type;
                             snappingInfo.TargetPoint = intersection;

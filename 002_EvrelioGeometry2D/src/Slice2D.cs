@@ -480,7 +480,7 @@ namespace Evrelio.Geometry2D
 
 				return shape.IsOnOutline(other.GetStartPoint(), precision)
 					&& shape.IsOnOutline(other.GetEndPoint(), precision)
-					&& shape.IsOnOutline(other.GetMidPoint());
+					&& shape.IsOnOutline(other.GetMidPoint(), precision);
 			}
 
 			return false;

@@ -1,0 +1,25 @@
+#!/usr/bin/env bash
+# Builds every part and runs every test assembly under Mono (WinForms ones under Xvfb), with the
+# null-modem stand-in linking /dev/ttyS90 and /dev/ttyS91. Ends with "N passed, N failed".
+set -u
+cd "$(dirname "$0")"
+export MONO_IOMAP=all
+dotnet build RoborunPlus.slnx -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
+
+eval "$(stubs/nullmodem/nullmodem.sh start)" || exit 1
+trap 'stubs/nullmodem/nullmodem.sh stop' EXIT
+
+runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+passed=0; failed=0; status=0
+for dll in 00*/tests/bin/Debug/net48/*.Tests.dll; do
+    log=$(mktemp)
+    timeout 900 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -noappdomain 2>&1 | tee "$log"
+    [ "${PIPESTATUS[0]}" -eq 0 ] || status=1
+    line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" "$log" | tail -n 1)
+    if [ -z "$line" ]; then failed=$((failed + 1)); status=1; continue; fi
+    read -r total errors fails skipped <<<"$(echo "$line" | sed -E 's/.*Total: ([0-9]+), Errors: ([0-9]+), Failed: ([0-9]+), Skipped: ([0-9]+).*/\1 \2 \3 \4/')"
+    passed=$((passed + total - errors - fails - skipped)); failed=$((failed + errors + fails))
+    rm -f "$log"
+done
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ] && exit $status || exit 1

@@ -1,0 +1,15 @@
+#!/usr/bin/env bash
+# Starts RoborunPlus under Mono. With --emulator it first links /dev/ttyS90 and /dev/ttyS91 with the
+# null-modem stand-in and runs under the machine name IP700, so RoborunPlus opens the 001 device
+# emulator itself (Form1_Load) and finds it through discovery. Needs root for /dev and unshare.
+cd "$(dirname "$0")"
+exe=004_RoborunPlus/src/bin/Debug/net48/RoborunPlus.exe
+[ -f "$exe" ] || dotnet build 004_RoborunPlus/src/RoborunPlus.vbproj -nologo -v q || exit 1
+export MONO_IOMAP=all
+if [ "${1:-}" = "--emulator" ]; then
+    eval "$(stubs/nullmodem/nullmodem.sh start)" || exit 1
+    trap 'stubs/nullmodem/nullmodem.sh stop' EXIT
+    unshare -u sh -c 'hostname IP700 && mono "$0"' "$exe"
+else
+    mono "$exe"
+fi
