@@ -24,7 +24,7 @@ namespace RenriRel.DeviceEmulator
 
     /// <summary>
     /// Serial settings and discovery strings shared with the host program, whose own DeviceHelper
-    /// holds the same values (see notes/discovery.md). The host writes DiscoveryRequest verbatim
+    /// holds the same values. The host writes DiscoveryRequest verbatim
     /// and looks for DiscoveryResponse in what it reads back.
     /// </summary>
     public static class DeviceHelper

@@ -183,7 +183,7 @@ namespace RenriRel.DeviceEmulator
                     {
                         // A failed read is swallowed and leaves data empty, so the loop just waits
                         // and polls again.
-                        data = CurrentPort.ReadExisting();
+                        if (CurrentPort.BytesToRead > 0) data = CurrentPort.ReadExisting();
                     }
                     catch
                     {
