@@ -15,9 +15,10 @@ for dll in 00*/tests/bin/Debug/net48/*.Tests.dll; do
     log=$(mktemp)
     timeout 900 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -noappdomain 2>&1 | tee "$log"
     [ "${PIPESTATUS[0]}" -eq 0 ] || status=1
-    line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" "$log" | tail -n 1)
+    line=$(grep -E "Total: [0-9]+" "$log" | tail -n 1)
     if [ -z "$line" ]; then failed=$((failed + 1)); status=1; continue; fi
-    read -r total errors fails skipped <<<"$(echo "$line" | sed -E 's/.*Total: ([0-9]+), Errors: ([0-9]+), Failed: ([0-9]+), Skipped: ([0-9]+).*/\1 \2 \3 \4/')"
+    count() { echo "$line" | grep -oE "$1: [0-9]+" | grep -oE "[0-9]+" || echo 0; }
+    total=$(count Total); errors=$(count Errors); fails=$(count Failed); skipped=$(count Skipped)
     passed=$((passed + total - errors - fails - skipped)); failed=$((failed + errors + fails))
     rm -f "$log"
 done
