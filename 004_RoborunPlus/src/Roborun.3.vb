@@ -79,7 +79,7 @@ Partial Public Class Roborun
         End If
     End Sub
 
-    Private Sub Leds_LedClick(sender As System.Object, e As System.EventArgs)
+    Private Sub Leds_LedClick(sender As System.Object, e As System.EventArgs) Handles ctrlTrackSensorRun.LedClick, ctrlFlowSensorRun.LedClick
         Dim led As LedIndicator = sender
         ' Clicking toggles the output bit. An LED in any state other than Off or On sends nothing.
         If led.State = LedStates.Off Then
@@ -296,7 +296,7 @@ Partial Public Class Roborun
         device.SendCommand(command)
     End Sub
 
-    Private Sub btnEmergencyStop_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnEmergencyStop_Click(sender As System.Object, e As System.EventArgs) Handles btnEmergencyStop.Click
 
         ' The image key doubles as the stop state. Leaving the stopped state requires
         ' confirmation.

@@ -121,6 +121,28 @@ Namespace My
                 Me("LogicUtilityArgs") = value
             End Set
         End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute()> _
+        <Global.System.Configuration.DefaultSettingValueAttribute("1")> _
+        Public Property TrackIndicatorSpeed() As Single
+            Get
+                Return CType(Me("TrackIndicatorSpeed"), Single)
+            End Get
+            Set(ByVal value As Single)
+                Me("TrackIndicatorSpeed") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute()> _
+        <Global.System.Configuration.DefaultSettingValueAttribute("10")> _
+        Public Property FlowPathScale() As Integer
+            Get
+                Return CType(Me("FlowPathScale"), Integer)
+            End Get
+            Set(ByVal value As Integer)
+                Me("FlowPathScale") = value
+            End Set
+        End Property
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _

@@ -1,41 +1,32 @@
-Imports RoborunPlus.DeviceHelpers
-Imports RoborunPlus.TreeHelpers
-
+''' <summary>
+''' The AHRS tab of the flow sensors: the orientation (EO) as roll, pitch and yaw in degrees.
+''' </summary>
 Public Class AHRSRunControl
-    Inherits UserControl
-    Implements IRunControl
+    Inherits RunControlBase
 
-    Private form As Roborun
-    Private device As RoboRunDevice
+    Private ReadOnly lblAngles As New Label With {.Dock = DockStyle.Fill, .Font = New Font("Microsoft Sans Serif", 20), .TextAlign = ContentAlignment.MiddleCenter}
 
-    Public Sub SaveSettings() Implements IRunControl.SaveSettings
+    Public Sub New()
+        Controls.Add(lblAngles)
+        ResetListValues()
     End Sub
-    Public Sub LoadSettings() Implements IRunControl.LoadSettings
+
+    Protected Overrides ReadOnly Property QueryNames As String()
+        Get
+            Return {"EO"}
+        End Get
+    End Property
+
+    Protected Overrides Sub ShowValues(ByVal name As String, ByVal values As List(Of Integer?))
+        ' Thousandths of a degree.
+        If values.Count >= 3 Then ShowAngles(values(0) / 1000, values(1) / 1000, values(2) / 1000)
     End Sub
-    Public Sub SetDevice(ByVal sourceForm As Roborun, ByVal sourceDevice As RoboRunDevice) Implements IRunControl.SetDevice
-        form = sourceForm
-        device = sourceDevice
+
+    Private Sub ShowAngles(ByVal roll As String, ByVal pitch As String, ByVal yaw As String)
+        lblAngles.Text = String.Format("Roll: {0}°" & vbNewLine & "Pitch: {1}°" & vbNewLine & "Yaw: {2}°", roll, pitch, yaw)
     End Sub
-    Public Sub ClearCaptions() Implements IRunControl.ClearCaptions
-    End Sub
-    Public Sub UpdateCaptions(ByVal controlBoard As TreeConfig, ByVal powerBoard As TreeConfig) Implements IRunControl.UpdateCaptions
-    End Sub
-    Public Sub ResetListValues() Implements IRunControl.ResetListValues
-    End Sub
-    Public Sub EnableCollectTimer(ByVal enabled As Boolean) Implements IRunControl.EnableCollectTimer
-    End Sub
-    Public Sub EnableCheckTimer(ByVal enabled As Boolean) Implements IRunControl.EnableCheckTimer
-    End Sub
-    Public Sub SetChartCongiguration(ByVal controlBoard As TreeConfig, ByVal powerBoard As TreeConfig) Implements IRunControl.SetChartCongiguration
-    End Sub
-    Public Function HandleCommand(ByVal e As DeviceCommandEventArgs) As Boolean Implements IRunControl.HandleCommand
-        Return False
-    End Function
-    Public Function GetQueryString() As String Implements IRunControl.GetQueryString
-        Return ""
-    End Function
-    Public Sub SendQueryString() Implements IRunControl.SendQueryString
-    End Sub
-    Public Sub UpdateChartFeeder() Implements IRunControl.UpdateChartFeeder
+
+    Public Overrides Sub ResetListValues()
+        ShowAngles("", "", "")
     End Sub
 End Class
