@@ -173,7 +173,7 @@ Partial Public Class Roborun
       TreeHelper.SetMaximumCheckBoxes(treeControlBoard, count)
    End Sub
 
-   Private Sub chkWorkOffline_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+   Private Sub chkWorkOffline_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkWorkOffline.CheckedChanged
       If chkWorkOffline.Checked Then
          device.Disconnect()
       Else
@@ -186,7 +186,7 @@ Partial Public Class Roborun
       ddlPowerBoard.Enabled = chkWorkOffline.Checked
    End Sub
 
-   Private Sub ddlPowerBoard_SelectionChangeCommitted(ByVal sender As System.Object, ByVal e As System.EventArgs)
+   Private Sub ddlPowerBoard_SelectionChangeCommitted(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ddlPowerBoard.SelectionChangeCommitted
       If chkWorkOffline.Checked AndAlso Not changingBoard Then
          ' Offline, the chosen item is used as both the control and the power board.
          SetBoard(CStr(ddlPowerBoard.SelectedItem), CStr(ddlPowerBoard.SelectedItem), "", False)
@@ -478,7 +478,7 @@ Partial Public Class Roborun
       Return False
    End Function
 
-   Private Sub worker_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
+   Private Sub worker_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles workerSaveToController.ProgressChanged, workerLoadFromController.ProgressChanged, workerDownloadCode.ProgressChanged
       ' Zero and negative percentages leave the bar unchanged.
       If e.ProgressPercentage > 0 Then
          frmProgress.Progress = e.ProgressPercentage
@@ -487,7 +487,7 @@ Partial Public Class Roborun
       End If
    End Sub
 
-   Private Sub worker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+   Private Sub worker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles workerSaveToController.RunWorkerCompleted, workerLoadFromController.RunWorkerCompleted, workerDownloadCode.RunWorkerCompleted
       If e.Cancelled Then
          frmProgress.ErrorMessage = ""
          frmProgress.DialogResult = DialogResult.Cancel
@@ -625,7 +625,7 @@ Partial Public Class Roborun
       End If
    End Sub
 
-   Private Sub workerLoadFromController_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+   Private Sub workerLoadFromController_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles workerLoadFromController.DoWork
       Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
       Dim commands As System.Collections.Specialized.StringCollection = CType(e.Argument, System.Collections.Specialized.StringCollection)
 
@@ -656,7 +656,7 @@ Partial Public Class Roborun
       Next i
    End Sub
 
-   Private Sub btnLoadFromController_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+   Private Sub btnLoadFromController_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoadFromController.Click
       LoadFromController()
    End Sub
 
@@ -690,7 +690,7 @@ Partial Public Class Roborun
       End If
    End Sub
 
-   Private Sub workerSaveToController_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+   Private Sub workerSaveToController_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles workerSaveToController.DoWork
       Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
       Dim commands As System.Collections.Specialized.StringCollection = CType(e.Argument, System.Collections.Specialized.StringCollection)
 
@@ -709,7 +709,7 @@ Partial Public Class Roborun
       End If
    End Sub
 
-   Private Sub btnSaveToController_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+   Private Sub btnSaveToController_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveToController.Click
       ' Update Aliase list
       TreeAliases = GetAliasesTree(True)
       LoadAliases()

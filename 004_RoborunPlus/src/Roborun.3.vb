@@ -19,7 +19,7 @@ Partial Public Class Roborun
     Inherits System.Windows.Forms.Form
     Implements IRangeEditorSupport
 
-    Private Sub btnSaveToDisk_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnSaveToDisk_Click(sender As System.Object, e As System.EventArgs) Handles btnSaveToDisk.Click
         ' The alias dictionary is rebuilt from the tree, and the nodes are marked unchanged,
         ' before the dialog opens.
         TreeAliases = GetAliasesTree(True)
@@ -51,7 +51,7 @@ Partial Public Class Roborun
         End If
     End Sub
 
-    Private Sub btnLoadFromDisk_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnLoadFromDisk_Click(sender As System.Object, e As System.EventArgs) Handles btnLoadFromDisk.Click
         Dim res = dlgLoadProfile.ShowDialog(Me)
         If res = Windows.Forms.DialogResult.OK Then
             Try
@@ -313,7 +313,7 @@ Partial Public Class Roborun
         End If
     End Sub
 
-    Private Sub btnRestoreFactoryDefaults_Click(sender As Object, e As EventArgs)
+    Private Sub btnRestoreFactoryDefaults_Click(sender As Object, e As EventArgs) Handles btnRestoreFactoryDefaults.Click
         Dim result As MsgBoxResult = MsgBox("This will restore the factory default configuration, reset the Roborun configuration trees, and clear your I/O label definitions.", MsgBoxStyle.OkCancel)
         If result <> MsgBoxResult.Ok Then Exit Sub
 
@@ -469,7 +469,7 @@ Partial Public Class Roborun
         End SyncLock
     End Sub
 
-    Private Sub btnViewPinout_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnViewPinout_Click(sender As System.Object, e As System.EventArgs) Handles btnViewPinout.Click
 
         ' An already open pinout window is brought forward, and restored if minimised, rather than
         ' a second one being opened.

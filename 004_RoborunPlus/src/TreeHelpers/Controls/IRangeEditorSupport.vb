@@ -22,6 +22,10 @@ Namespace TreeHelpers.Controls
     ''' Every control that edits a node's value.
     ''' </summary>
     Public Interface INodeControl
+        ''' <summary>The value as the sensor reads and writes it; "" when there is none.</summary>
+        Property Value As String
+        ''' <summary>Whether the user changed the value since it was last read, loaded or saved.</summary>
+        Property Changed As Boolean
     End Interface
 
 End Namespace
