@@ -572,7 +572,7 @@ Partial Public Class Roborun
       Return unlock
    End Function
 
-   Private Sub btnAddRemoveLock_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+   Private Sub btnAddRemoveLock_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddRemoveLock.Click
       QueryDeviceLocked()
       If isDeviceLocked Then
          If MsgBoxResult.Yes = MsgBox("Are you sure you want to remove the lock key?", MsgBoxStyle.YesNo) Then
