@@ -54,10 +54,11 @@ Public Class ProgressForm
         End Set
     End Property
 
-    Protected Overrides Sub OnShown(ByVal e As EventArgs)
-        ' The same form serves every operation, so Cancel is enabled again for each one.
-        btnCancel.Enabled = True
-        MyBase.OnShown(e)
+    Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
+        ' The same form serves every operation (Shown comes only once), so Cancel is enabled
+        ' again each time it shows.
+        If Visible Then btnCancel.Enabled = True
+        MyBase.OnVisibleChanged(e)
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click

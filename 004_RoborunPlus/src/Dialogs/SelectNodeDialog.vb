@@ -56,9 +56,11 @@ Public Class SelectNodeDialog
         End If
     End Sub
 
-    Protected Overrides Sub OnShown(ByVal e As EventArgs)
-        SelectedNode = -1
-        MyBase.OnShown(e)
+    Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
+        ' Shown is raised only the first time and Roborun reuses this dialog, so each showing
+        ' starts with no choice here.
+        If Visible Then SelectedNode = -1
+        MyBase.OnVisibleChanged(e)
     End Sub
 
     Private Sub btnRefresh_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRefresh.Click
