@@ -512,7 +512,7 @@ Partial Public Class Roborun
 
     End Function
 
-    Private Sub syntaxEditor_DeviceDownloadRequest(sender As Object, e As Evrelio.MicroBasic.DeviceDownloadRequestEventArgs)
+    Private Sub syntaxEditor_DeviceDownloadRequest(sender As Object, e As Evrelio.MicroBasic.DeviceDownloadRequestEventArgs) Handles syntaxEditor.DeviceDownloadRequest
         ' An empty download sends nothing at all, not even the entry command.
         If e.Commands.Count = 0 Then
             Exit Sub
@@ -543,7 +543,7 @@ Partial Public Class Roborun
 
     End Sub
 
-    Private Sub workerDownloadCode_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub workerDownloadCode_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles workerDownloadCode.DoWork
         Dim worker As System.ComponentModel.BackgroundWorker = sender
 
         Dim commands As List(Of String) = e.Argument
@@ -731,7 +731,7 @@ Partial Public Class Roborun
         Threading.Thread.Sleep(100)
     End Sub
 
-    Private Sub syntaxEditor_VariableRequest(sender As Object, e As Evrelio.MicroBasic.VariableRequestEventArgs)
+    Private Sub syntaxEditor_VariableRequest(sender As Object, e As Evrelio.MicroBasic.VariableRequestEventArgs) Handles syntaxEditor.VariableRequest
         Dim cmd = "?MBV"
         If e.Variable.Type = Evrelio.MicroBasic.Compiler.Common.CompilerVariableType.Bytes Then cmd = "?MBB"
         ' At most 6 elements are requested. For example, a variable of length 10 is requested with
