@@ -1,0 +1,166 @@
+Imports System.IO.Ports
+Imports System.Reflection
+Imports System.Threading
+Imports Evrelio.MicroBasic.Compiler.Common
+Imports RoborunPlus.DeviceHelpers
+
+''' <summary>
+''' The script tab through Roborun: the download handshake and the variable hint with a peer on
+''' the null modem answering as the sensor, and the constants list saved in the settings.
+''' </summary>
+Public Class ScriptTests
+    Implements IClassFixture(Of ScriptTests.Sensor)
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+
+    Private Shared Function Member(ByVal o As Object, ByVal name As String, ParamArray args As Object()) As Object
+        Dim t As Type = If(TypeOf o Is Type, o, o.GetType())
+        Dim m = t.GetMember(name, Flags)(0)
+        If TypeOf m Is PropertyInfo Then Return CType(m, PropertyInfo).GetValue(If(TypeOf o Is Type, Nothing, o))
+        Return CType(m, MethodInfo).Invoke(o, args)
+    End Function
+
+    ''' <summary>
+    ''' One Roborun for the class on one UI thread (Mono's WinForms takes one), on the program
+    ''' port; the peer answers each line the program sends with Answer(line).
+    ''' </summary>
+    Public Class Sensor
+        Implements IDisposable
+        Public Form As Roborun
+        Public Answer As Func(Of String, String) = Function(line) Nothing
+        Public ReadOnly Received As New List(Of String)
+        Private ReadOnly peer As New SerialPort(TestPorts.PeerPort, DeviceHelper.BaudRate)
+        Private ReadOnly ui, reader As Thread
+        Private stopPeer As Boolean
+
+        Public Sub New()
+            ' Roborun lists the Trees folder beside the running program, here the test runner.
+            IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "Trees"))
+            Dim ready As New ManualResetEvent(False)
+            ui = New Thread(Sub()
+                                Form = New Roborun()
+                                Member(Form, "device").SetPort(TestPorts.ProgramPort)
+                                AddHandler Form.Shown, Sub() ready.Set()
+                                Application.Run(Form)
+                            End Sub)
+            ui.SetApartmentState(ApartmentState.STA)
+            peer.Open()
+            reader = New Thread(AddressOf ReadPeer)
+            reader.Start()
+            ui.Start()
+            ready.WaitOne(30000)
+            Thread.Sleep(1000)
+        End Sub
+
+        Private Sub ReadPeer()
+            Dim buffer As String = ""
+            While Not stopPeer
+                Thread.Sleep(5)
+                If peer.BytesToRead = 0 Then Continue While
+                buffer &= peer.ReadExisting()
+                While buffer.Contains(vbCr)
+                    Dim line = buffer.Substring(0, buffer.IndexOf(vbCr))
+                    buffer = buffer.Substring(line.Length + 1)
+                    ' The start's "# C" and the periodic "?trn" are not the script tab's.
+                    If line.StartsWith("# ") OrElse line.StartsWith("?trn") Then Continue While
+                    SyncLock Received
+                        Received.Add(line)
+                    End SyncLock
+                    Dim reply = Answer(line)
+                    If reply IsNot Nothing Then peer.Write(reply & vbCr)
+                End While
+            End While
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            stopPeer = True
+            ' Disposed rather than closed, so no save prompt comes up for the edited script;
+            ' isFormClosed keeps the unplug from showing the lost-sensor dialog, as on a close.
+            Form.Invoke(Sub()
+                            GetType(Roborun).GetField("isFormClosed", Flags).SetValue(Form, True)
+                            Member(Form, "device").Disconnect()
+                            Form.Dispose()
+                        End Sub)
+            ui.Join(10000)
+            reader.Join()
+            peer.Close()
+        End Sub
+    End Class
+
+    Private ReadOnly sensorFixture As Sensor
+
+    Public Sub New(ByVal fixture As Sensor)
+        sensorFixture = fixture
+        fixture.Received.Clear()
+    End Sub
+
+    ''' <summary>Runs the download worker on the UI thread and gives the error it ended with.</summary>
+    Private Function Download(ByVal lines As String()) As Exception
+        Dim done As New ManualResetEvent(False)
+        Dim result As Exception = Nothing
+        sensorFixture.Form.Invoke(Sub()
+                               Dim worker As ComponentModel.BackgroundWorker = Member(sensorFixture.Form, "workerDownloadCode")
+                               Dim completed As ComponentModel.RunWorkerCompletedEventHandler = Sub(s, e)
+                                                                                                   result = e.Error
+                                                                                                   RemoveHandler worker.RunWorkerCompleted, completed
+                                                                                                   done.Set()
+                                                                                               End Sub
+                               AddHandler worker.RunWorkerCompleted, completed
+                               worker.RunWorkerAsync(New List(Of String)(lines))
+                           End Sub)
+        Assert.True(done.WaitOne(20000))
+        Return result
+    End Function
+
+    <Fact>
+    Public Sub DownloadWaitsForHldThenPlusAndStopsOnMinus()
+        sensorFixture.Answer = Function(line) If(line.StartsWith("%SLD"), "HLD", If(line = "!r 0", Nothing, If(line = "bad", "-", "+")))
+        Assert.Null(Download({"%SLD 321654987", "a = 1", "b = 2"}))
+        Assert.Equal({"!r 0", "%SLD 321654987", "a = 1", "b = 2"}, sensorFixture.Received.ToArray())
+
+        sensorFixture.Received.Clear()
+        Dim err = Download({"%SLD 321654987", "bad", "never sent"})
+        Assert.Equal("Script storage error. Download aborted", err.Message)
+        Assert.DoesNotContain("never sent", sensorFixture.Received)
+    End Sub
+
+    <Fact>
+    Public Sub InspectedArrayShowsItsValuesInBrackets()
+        sensorFixture.Answer = Function(line) If(line.StartsWith("?MBV"), "MBV=5:7", Nothing)
+        Dim editor As Control = Member(sensorFixture.Form, "syntaxEditor")
+        sensorFixture.Form.Invoke(Sub()
+                               CType(Member(sensorFixture.Form, "tabMain"), TabControl).SelectedTab = Member(sensorFixture.Form, "tpSyntax")
+                               Dim text = editor.Controls.OfType(Of TextBox)().First()
+                               text.Text = "dim count as integer" & vbCrLf & "dim speed[3] as integer"
+                               text.SelectionStart = text.Text.IndexOf("speed")
+                               Member(editor, "set_IsInspectingVariables", True)
+                           End Sub)
+        Thread.Sleep(1500)
+        Dim hint As String = sensorFixture.Form.Invoke(Function() editor.Controls.OfType(Of StatusStrip)().First().Items(1).Text)
+        Assert.Contains("?MBV 1 3", sensorFixture.Received)
+        Assert.Equal("speed Integer [3] = [5, 7, ...]", hint)
+    End Sub
+
+    <Fact>
+    Public Sub ConstantsAnswersAreSavedWithAliasesAndReadBack()
+        Dim saved As String = sensorFixture.Form.Invoke(
+            Function()
+                For Each reply In {"|~=FL:0:6", "|!=R:12", "|?=ABCDEF:50:30", "|?=bad"}
+                    Dim i = reply.IndexOf("=")
+                    Member(sensorFixture.Form, "HandleConstantsCommands", New DeviceCommandEventArgs(reply, reply.Substring(0, i), reply.Substring(i + 1)))
+                Next
+                Member(sensorFixture.Form, "timerChangeList_Tick", sensorFixture.Form, EventArgs.Empty)
+                Dim settings = Member(Type.GetType("RoborunPlus.My.MySettings, RoborunPlus"), "Default")
+                Dim xml As String = settings("ConstantsList")
+                settings("ConstantsList") = ""
+                settings.Save()
+                Return xml
+            End Function)
+
+        Dim list = CompilerConstantsList.FromXmlString(saved)
+        Assert.Equal(0, list.ConfigList.List("_FL"))
+        Assert.Equal(12, list.CommandsList.List("_R"))
+        Assert.Equal(12, list.CommandsList.List("_BRUN"))
+        Assert.Equal(50, list.ValuesList.List("_ABCDEF"))
+        Assert.Equal(1, list.ValuesList.List.Count)
+    End Sub
+End Class
