@@ -97,17 +97,17 @@ Public Class ScriptTests
     Private Function Download(ByVal lines As String()) As Exception
         Dim done As New ManualResetEvent(False)
         Dim result As Exception = Nothing
+        Dim worker As ComponentModel.BackgroundWorker = Member(sensorFixture.Form, "workerDownloadCode")
+        Dim completed As ComponentModel.RunWorkerCompletedEventHandler = Sub(s, e)
+                                                                             result = e.Error
+                                                                             done.Set()
+                                                                         End Sub
         sensorFixture.Form.Invoke(Sub()
-                               Dim worker As ComponentModel.BackgroundWorker = Member(sensorFixture.Form, "workerDownloadCode")
-                               Dim completed As ComponentModel.RunWorkerCompletedEventHandler = Sub(s, e)
-                                                                                                   result = e.Error
-                                                                                                   RemoveHandler worker.RunWorkerCompleted, completed
-                                                                                                   done.Set()
-                                                                                               End Sub
-                               AddHandler worker.RunWorkerCompleted, completed
-                               worker.RunWorkerAsync(New List(Of String)(lines))
-                           End Sub)
+                                      AddHandler worker.RunWorkerCompleted, completed
+                                      worker.RunWorkerAsync(New List(Of String)(lines))
+                                  End Sub)
         Assert.True(done.WaitOne(20000))
+        sensorFixture.Form.Invoke(Sub() RemoveHandler worker.RunWorkerCompleted, completed)
         Return result
     End Function
 
