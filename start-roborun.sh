@@ -7,9 +7,9 @@ exe=004_RoborunPlus/src/bin/Debug/net48/RoborunPlus.exe
 [ -f "$exe" ] || dotnet build 004_RoborunPlus/src/RoborunPlus.vbproj -nologo -v q || exit 1
 export MONO_IOMAP=all
 if [ "${1:-}" = "--emulator" ]; then
-    eval "$(stubs/nullmodem/nullmodem.sh start)" || exit 1
+    preload=$(stubs/nullmodem/nullmodem.sh start | sed 's/^export LD_PRELOAD=//') || exit 1
     trap 'stubs/nullmodem/nullmodem.sh stop' EXIT
-    unshare -u sh -c 'hostname IP700 && mono "$0"' "$exe"
+    unshare -u sh -c 'hostname IP700 && LD_PRELOAD="$1" mono "$0"' "$exe" "$preload"
 else
     mono "$exe"
 fi

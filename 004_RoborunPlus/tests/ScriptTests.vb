@@ -33,8 +33,6 @@ Public Class ScriptTests
         Private stopPeer As Boolean
 
         Public Sub New()
-            ' Roborun lists the Trees folder beside the running program, here the test runner.
-            IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "Trees"))
             Dim ready As New ManualResetEvent(False)
             ui = New Thread(Sub()
                                 Form = New Roborun()
