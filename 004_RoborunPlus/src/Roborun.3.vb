@@ -261,7 +261,7 @@ Partial Public Class Roborun
         device.SendCommand(ChrW(27) + vbCr)
     End Sub
 
-    Private Sub timerCheckController_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub timerCheckController_Tick(sender As System.Object, e As System.EventArgs) Handles timerCheckController.Tick
         device.SendCommand("?trn")
     End Sub
 

@@ -506,7 +506,7 @@ Partial Public Class RoboRunDevice
 
         Thread.Sleep(iReadDelay)
 
-        Dim existingData As String = currentSerialPort.ReadExisting()
+        Dim existingData As String = If(currentSerialPort.BytesToRead > 0, currentSerialPort.ReadExisting(), "")
         If existingData.IndexOf(DeviceHelper.DiscoveryToRecieve) < 0 Then
           Try
             ' Close errors are ignored so the Closed status is still reported.
@@ -620,7 +620,7 @@ Partial Public Class RoboRunDevice
         Return ""
       End If
       Try
-        Return CurrentPort.ReadExisting()
+        If CurrentPort.BytesToRead > 0 Then Return CurrentPort.ReadExisting()
       Catch
       End Try
     End SyncLock
