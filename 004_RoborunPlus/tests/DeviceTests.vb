@@ -1,0 +1,158 @@
+Imports System.IO
+Imports System.Threading
+Imports RoborunPlus.DeviceHelpers
+Imports RenriRel.DeviceEmulator
+
+''' <summary>
+''' The serial device layer over the null-modem stand-in: RoboRunDevice on TestPorts.ProgramPort,
+''' the 001 emulator on TestPorts.PeerPort. Each test runs on one thread with a WinForms context,
+''' so device events arrive in order while Pump runs. Discovery probes every listed port, so run
+''' these where only the test pair is listed.
+''' </summary>
+Public Class DeviceTests
+    Private Shared ReadOnly Settings As Global.RoborunPlus.My.MySettings = Global.RoborunPlus.My.MySettings.Default
+
+
+    ''' <summary>Mono's WinForms keeps to one thread, so every test body runs on this one.</summary>
+    Private Shared ReadOnly Work As New System.Collections.Concurrent.BlockingCollection(Of Action)
+    Private Shared UiThread As Thread
+
+    Private Shared Sub OnUiThread(ByVal body As Action)
+        SyncLock Work
+            If UiThread Is Nothing Then
+                UiThread = New Thread(Sub()
+                                          SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+                                          For Each a In Work.GetConsumingEnumerable()
+                                              a()
+                                          Next
+                                      End Sub)
+                UiThread.IsBackground = True
+                UiThread.SetApartmentState(ApartmentState.STA)
+                UiThread.Start()
+            End If
+        End SyncLock
+        Dim failure As Exception = Nothing
+        Dim done As New ManualResetEvent(False)
+        Work.Add(Sub()
+                     Try
+                         body()
+                     Catch ex As Exception
+                         failure = ex
+                     End Try
+                     done.Set()
+                 End Sub)
+        Assert.True(done.WaitOne(60000), "test thread timed out")
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>Pumps messages until the condition holds or the time is up.</summary>
+    Private Shared Function Pump(ByVal condition As Func(Of Boolean), ByVal ms As Integer) As Boolean
+        Dim limit = Now.AddMilliseconds(ms)
+        While Not condition() AndAlso Now < limit
+            Application.DoEvents()
+            Thread.Sleep(10)
+        End While
+        Return condition()
+    End Function
+
+    Private Shared Function StartEmulator() As RoborunEmulator
+        Dim emu As New RoborunEmulator()
+        ' Answers discovery as the emulator form does.
+        AddHandler emu.DeviceCheck, Sub(s, e) emu.Write(RenriRel.DeviceEmulator.DeviceHelper.DiscoveryResponse)
+        emu.Connect(PeerPort)
+        Assert.True(Pump(Function() emu.IsConnected, 5000), "emulator did not open " & PeerPort)
+        Return emu
+    End Function
+
+    <Fact>
+    Public Sub DiscoveryFindsTheEmulatorAndNoticesItsLoss()
+        OnUiThread(Sub()
+                       Dim emu = StartEmulator()
+                       Dim device As New RoboRunDevice()
+                       Dim plugged As String = Nothing, unplugged As String = Nothing
+                       AddHandler device.DevicePlugged, Sub(s, e) plugged = e.PortName
+                       AddHandler device.DeviceUnPlugged, Sub(s, e) unplugged = e.PortName
+                       Try
+                           device.Connect()
+                           Assert.True(Pump(Function() plugged IsNot Nothing, 10000), "device not found")
+                           Assert.Equal(ProgramPort, plugged)
+                           ' Probes keep being answered, so the device stays plugged past the reply delay.
+                           Assert.False(Pump(Function() unplugged IsNot Nothing, 2500))
+                           emu.Disconnect()
+                           Assert.True(Pump(Function() unplugged IsNot Nothing, 6000), "loss not noticed")
+                           Assert.Equal(ProgramPort, unplugged)
+                       Finally
+                           device.SetPort(ProgramPort)
+                           device.Disconnect()
+                           emu.Disconnect()
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ConsoleTextReachesThePeerAndRepliesBecomeCommandsInOrder()
+        OnUiThread(Sub()
+                       Dim emu = StartEmulator()
+                       Dim received As New List(Of String)
+                       AddHandler emu.CommandReceived, Sub(s, e) received.Add(e.Data)
+                       Dim device As New RoboRunDevice()
+                       Dim plugged = False
+                       Dim commands As New List(Of String)
+                       AddHandler device.DevicePlugged, Sub(s, e) plugged = True
+                       AddHandler device.DeviceCommand, Sub(s, e) commands.Add(e.CommandText & "|" & e.CommandArguments)
+                       Try
+                           device.SetPort(ProgramPort)
+                           device.Connect()
+                           Assert.True(Pump(Function() plugged, 5000), "fixed port not opened")
+
+                           Assert.True(device.SendCommand("?ctr"))
+                           Assert.True(Pump(Function() received.Contains("?ctr"), 3000), "console text not received")
+
+                           emu.Write("A=1" & vbCr & "B=2" & vbCr & "C=")
+                           Assert.True(Pump(Function() commands.Count >= 2, 3000))
+                           Thread.Sleep(300)
+                           Application.DoEvents()
+                           Assert.Equal({"A|1", "B|2"}, commands.ToArray())
+                           ' The unfinished "C=" was kept and completes with the next read.
+                           emu.Write("3" & vbCr)
+                           Assert.True(Pump(Function() commands.Count >= 3, 3000))
+                           Assert.Equal("C|3", commands(2))
+                       Finally
+                           device.Disconnect()
+                           emu.Disconnect()
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RoborunSavesItsSettingsOnCloseAndReadsThemBack()
+        OnUiThread(Sub()
+                       ' Form1_Load needs a Trees folder beside the running executable.
+                       Directory.CreateDirectory(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "Trees"))
+                       Settings.DeviceUnlockKey = "4242"
+                       Settings.TreeAliasesString = "din1=Start"
+                       Dim form As New Roborun()
+                       form.chkWorkOffline.Checked = True
+                       form.Show()
+                       Application.DoEvents()
+                       form.tabMain.SelectedIndex = 1
+                       form.TxData3.Text = "?fid"
+                       form.Close()
+
+                       Settings.Reload()
+                       Dim again As New Roborun()
+                       again.chkWorkOffline.Checked = True
+                       again.Show()
+                       Application.DoEvents()
+                       Try
+                           Assert.Equal(1, again.tabMain.SelectedIndex)
+                           Assert.Equal("?fid", again.TxData3.Text)
+                           Assert.Equal("4242", Settings.DeviceUnlockKey)
+                           Assert.Contains("din1", Settings.TreeAliasesString)
+                       Finally
+                           again.Close()
+                       End Try
+                   End Sub)
+    End Sub
+
+End Class
