@@ -56,8 +56,8 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute()> _
         ' Kept as XML: Mono trims String-serialized values, which would drop the leading empty lines.
+        <Global.System.Configuration.UserScopedSettingAttribute()> _
         <Global.System.Configuration.SettingsSerializeAsAttribute(Global.System.Configuration.SettingsSerializeAs.Xml)> _
         <Global.System.Configuration.DefaultSettingValueAttribute("")> _
         Public Property OutData() As String
