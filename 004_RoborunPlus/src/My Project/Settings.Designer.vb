@@ -56,7 +56,9 @@ Namespace My
             End Set
         End Property
 
+        ' Kept as XML: Mono trims String-serialized values, which would drop the leading empty lines.
         <Global.System.Configuration.UserScopedSettingAttribute()> _
+        <Global.System.Configuration.SettingsSerializeAsAttribute(Global.System.Configuration.SettingsSerializeAs.Xml)> _
         <Global.System.Configuration.DefaultSettingValueAttribute("")> _
         Public Property OutData() As String
             Get
