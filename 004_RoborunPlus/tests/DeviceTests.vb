@@ -13,48 +13,6 @@ Public Class DeviceTests
     Private Shared ReadOnly Settings As Global.RoborunPlus.My.MySettings = Global.RoborunPlus.My.MySettings.Default
 
 
-    ''' <summary>Mono's WinForms keeps to one thread, so every test body runs on this one.</summary>
-    Private Shared ReadOnly Work As New System.Collections.Concurrent.BlockingCollection(Of Action)
-    Private Shared UiThread As Thread
-
-    Private Shared Sub OnUiThread(ByVal body As Action)
-        SyncLock Work
-            If UiThread Is Nothing Then
-                UiThread = New Thread(Sub()
-                                          SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
-                                          For Each a In Work.GetConsumingEnumerable()
-                                              a()
-                                          Next
-                                      End Sub)
-                UiThread.IsBackground = True
-                UiThread.SetApartmentState(ApartmentState.STA)
-                UiThread.Start()
-            End If
-        End SyncLock
-        Dim failure As Exception = Nothing
-        Dim done As New ManualResetEvent(False)
-        Work.Add(Sub()
-                     Try
-                         body()
-                     Catch ex As Exception
-                         failure = ex
-                     End Try
-                     done.Set()
-                 End Sub)
-        Assert.True(done.WaitOne(60000), "test thread timed out")
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
-    End Sub
-
-    ''' <summary>Pumps messages until the condition holds or the time is up.</summary>
-    Private Shared Function Pump(ByVal condition As Func(Of Boolean), ByVal ms As Integer) As Boolean
-        Dim limit = Now.AddMilliseconds(ms)
-        While Not condition() AndAlso Now < limit
-            Application.DoEvents()
-            Thread.Sleep(10)
-        End While
-        Return condition()
-    End Function
-
     Private Shared Function StartEmulator() As RoborunEmulator
         Dim emu As New RoborunEmulator()
         ' Answers discovery as the emulator form does.
@@ -127,12 +85,11 @@ Public Class DeviceTests
     <Fact>
     Public Sub RoborunSavesItsSettingsOnCloseAndReadsThemBack()
         OnUiThread(Sub()
-                       ' Form1_Load needs a Trees folder beside the running executable.
-                       Directory.CreateDirectory(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "Trees"))
                        Settings.DeviceUnlockKey = "4242"
                        Settings.TreeAliasesString = "din1=Start"
+                       ' On a fixed port, as a user who picked it; the peer end stays closed.
                        Dim form As New Roborun()
-                       form.chkWorkOffline.Checked = True
+                       form.device.SetPort(ProgramPort)
                        form.Show()
                        Application.DoEvents()
                        form.tabMain.SelectedIndex = 1
@@ -141,7 +98,7 @@ Public Class DeviceTests
 
                        Settings.Reload()
                        Dim again As New Roborun()
-                       again.chkWorkOffline.Checked = True
+                       again.device.SetPort(ProgramPort)
                        again.Show()
                        Application.DoEvents()
                        Try

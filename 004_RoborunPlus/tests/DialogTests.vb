@@ -27,68 +27,77 @@ Public Class DialogTests
 
     <Fact>
     Public Sub ProgressCancelStopsTheWorker()
-        ' As PerformOperation / worker_RunWorkerCompleted: the worker starts, then the modal form.
-        Dim frm As New ProgressForm
-        Dim worker As New BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
-        AddHandler worker.DoWork, Sub(s, e)
-                                      While Not worker.CancellationPending
-                                          Threading.Thread.Sleep(10)
-                                      End While
-                                      e.Cancel = True
-                                  End Sub
-        AddHandler worker.ProgressChanged, Sub(s, e) frm.Progress = e.ProgressPercentage
-        AddHandler worker.RunWorkerCompleted, Sub(s, e)
-                                                  frm.DialogResult = If(e.Cancelled, DialogResult.Cancel, DialogResult.OK)
-                                                  frm.Hide()
-                                              End Sub
-        frm.Caption = "Loading configuration from sensor..."
-        frm.Worker = worker
-        worker.RunWorkerAsync()
-        Dim result = ShowAndDo(frm, Sub() FindButton(frm, "Cancel").PerformClick())
-        Assert.Equal(DialogResult.Cancel, result)
-        Assert.False(worker.IsBusy)
+        OnUiThread(
+            Sub()
+                ' As PerformOperation / worker_RunWorkerCompleted: the worker starts, then the modal form.
+                Dim frm As New ProgressForm
+                Dim worker As New BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
+                AddHandler worker.DoWork, Sub(s, e)
+                                              While Not worker.CancellationPending
+                                                  Threading.Thread.Sleep(10)
+                                              End While
+                                              e.Cancel = True
+                                          End Sub
+                AddHandler worker.ProgressChanged, Sub(s, e) frm.Progress = e.ProgressPercentage
+                AddHandler worker.RunWorkerCompleted, Sub(s, e)
+                                                          frm.DialogResult = If(e.Cancelled, DialogResult.Cancel, DialogResult.OK)
+                                                          frm.Hide()
+                                                      End Sub
+                frm.Caption = "Loading configuration from sensor..."
+                frm.Worker = worker
+                worker.RunWorkerAsync()
+                Dim result = ShowAndDo(frm, Sub() FindButton(frm, "Cancel").PerformClick())
+                Assert.Equal(DialogResult.Cancel, result)
+                Assert.False(worker.IsBusy)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub SelectNodeListsTheClNodesAndGivesTheChosenOne()
-        ' "CL=3::53" reaches SetNodes as 3, Nothing, 53; OK takes the selected node.
-        Dim dlg As New SelectNodeDialog
-        dlg.SetNodes(New List(Of UInteger?) From {3UI, Nothing, 53UI})
-        Dim result = ShowAndDo(dlg, Sub()
-                                        Dim list = dlg.Controls.OfType(Of ListBox).Single()
-                                        Assert.Equal(2, list.Items.Count)
-                                        list.SelectedIndex = 1
-                                        FindButton(dlg, "OK").PerformClick()
-                                    End Sub)
-        Assert.Equal(DialogResult.OK, result)
-        Assert.Equal(53, dlg.SelectedNode)
-        ' Cancel gives -1, which Roborun takes as "no download".
-        result = ShowAndDo(dlg, Sub() FindButton(dlg, "Cancel").PerformClick())
-        Assert.Equal(DialogResult.Cancel, result)
-        Assert.Equal(-1, dlg.SelectedNode)
+        OnUiThread(
+            Sub()
+                ' "CL=3::53" reaches SetNodes as 3, Nothing, 53; OK takes the selected node.
+                Dim dlg As New SelectNodeDialog
+                dlg.SetNodes(New List(Of UInteger?) From {3UI, Nothing, 53UI})
+                Dim result = ShowAndDo(dlg, Sub()
+                                                Dim list = dlg.Controls.OfType(Of ListBox).Single()
+                                                Assert.Equal(2, list.Items.Count)
+                                                list.SelectedIndex = 1
+                                                FindButton(dlg, "OK").PerformClick()
+                                            End Sub)
+                Assert.Equal(DialogResult.OK, result)
+                Assert.Equal(53, dlg.SelectedNode)
+                ' Cancel gives -1, which Roborun takes as "no download".
+                result = ShowAndDo(dlg, Sub() FindButton(dlg, "Cancel").PerformClick())
+                Assert.Equal(DialogResult.Cancel, result)
+                Assert.Equal(-1, dlg.SelectedNode)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub LockKeyFormsGiveTheKeyAndRememberChoice()
-        Dim change As New ChangeLockKeyForm
-        Dim result = ShowAndDo(change, Sub()
-                                           For Each box In change.Controls.OfType(Of TextBox)()
-                                               box.Text = "4321"
-                                           Next
-                                           change.Controls.OfType(Of CheckBox).Single().Checked = True
-                                           FindButton(change, "OK").PerformClick()
-                                       End Sub)
-        Assert.Equal(DialogResult.OK, result)
-        Assert.Equal(4321, change.LockKey)
-        Assert.True(change.RememberKey)
+        OnUiThread(
+            Sub()
+                Dim change As New ChangeLockKeyForm
+                Dim result = ShowAndDo(change, Sub()
+                                                   For Each box In change.Controls.OfType(Of TextBox)()
+                                                       box.Text = "4321"
+                                                   Next
+                                                   change.Controls.OfType(Of CheckBox).Single().Checked = True
+                                                   FindButton(change, "OK").PerformClick()
+                                               End Sub)
+                Assert.Equal(DialogResult.OK, result)
+                Assert.Equal(4321, change.LockKey)
+                Assert.True(change.RememberKey)
 
-        Dim obtain As New ObtainLockKeyForm
-        result = ShowAndDo(obtain, Sub()
-                                       obtain.Controls.OfType(Of TextBox).Single().Text = "4321"
-                                       FindButton(obtain, "OK").PerformClick()
-                                   End Sub)
-        Assert.Equal(DialogResult.OK, result)
-        Assert.Equal(4321, obtain.UnlockKey)
-        Assert.False(obtain.RememberKey)
+                Dim obtain As New ObtainLockKeyForm
+                result = ShowAndDo(obtain, Sub()
+                                               obtain.Controls.OfType(Of TextBox).Single().Text = "4321"
+                                               FindButton(obtain, "OK").PerformClick()
+                                           End Sub)
+                Assert.Equal(DialogResult.OK, result)
+                Assert.Equal(4321, obtain.UnlockKey)
+                Assert.False(obtain.RememberKey)
+            End Sub)
     End Sub
 End Class

@@ -24,42 +24,48 @@ Public Class RunTests
 
     <Fact>
     Public Sub PanelsQueryAndShowTheirReplies()
-        Assert.Equal("?EO_# 10", New AHRSRunControl().GetQueryString())
-        Assert.Equal("?MM_?EO_?FS_?FF_?D_?DO_?AI_?PI_# 10", New FlowSensorRunControl().GetQueryString())
-        Dim panel As New TrackSensorRunControl()
-        Assert.Equal("?T_?MZ_?FS_?FF_?D_?DO_?AI_?PI_# 10", panel.GetQueryString())
+        OnUiThread(
+            Sub()
+                Assert.Equal("?EO_# 10", New AHRSRunControl().GetQueryString())
+                Assert.Equal("?MM_?EO_?FS_?FF_?D_?DO_?AI_?PI_# 10", New FlowSensorRunControl().GetQueryString())
+                Dim panel As New TrackSensorRunControl()
+                Assert.Equal("?T_?MZ_?FS_?FF_?D_?DO_?AI_?PI_# 10", panel.GetQueryString())
 
-        Assert.True(panel.HandleCommand(Reply("AI=20:30::50")))
-        Assert.True(panel.HandleCommand(Reply("do=5")))
-        Assert.False(panel.HandleCommand(Reply("trn=RCB100:FLW100")))
-        Dim analog = Find(Of ListView)(panel)(0)
-        Assert.Equal({"20", "30", "", "50"}, analog.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
-        Dim outputs = Find(Of LedIndicatorList)(panel)(0)
-        Assert.Equal(New LedStates() {LedStates.On, LedStates.Off, LedStates.On, LedStates.Off}, outputs.Items.Take(4).Select(Function(l) l.State).ToArray())
+                Assert.True(panel.HandleCommand(Reply("AI=20:30::50")))
+                Assert.True(panel.HandleCommand(Reply("do=5")))
+                Assert.False(panel.HandleCommand(Reply("trn=RCB100:FLW100")))
+                Dim analog = Find(Of ListView)(panel)(0)
+                Assert.Equal({"20", "30", "", "50"}, analog.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+                Dim outputs = Find(Of LedIndicatorList)(panel)(0)
+                Assert.Equal(New LedStates() {LedStates.On, LedStates.Off, LedStates.On, LedStates.Off}, outputs.Items.Take(4).Select(Function(l) l.State).ToArray())
 
-        panel.ResetListValues()
-        Assert.Equal("", analog.Items(0).SubItems(1).Text)
-        Assert.Equal(LedStates.Off, outputs.Items(0).State)
+                panel.ResetListValues()
+                Assert.Equal("", analog.Items(0).SubItems(1).Text)
+                Assert.Equal(LedStates.Off, outputs.Items(0).State)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub LedClickTogglesTheOutputThroughRoborun()
-        Using form As New Roborun(), port As New SerialPort(TestPorts.ProgramPort), peer As New SerialPort(TestPorts.PeerPort)
-            port.Open()
-            peer.Open()
-            peer.ReadTimeout = 2000
-            Dim device = CType(GetType(Roborun).GetProperty("device", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), RoboRunDevice)
-            GetType(RoboRunDevice).GetField("_currentPort", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(device, port)
-            Dim panel = CType(form.Controls.Find("ctrlTrackSensorRun", True)(0), TrackSensorRunControl)
-            Dim led = Find(Of LedIndicatorList)(panel)(0).Items(1)
-            Dim click = GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        OnUiThread(
+            Sub()
+                Using form As New Roborun(), port As New SerialPort(TestPorts.ProgramPort), peer As New SerialPort(TestPorts.PeerPort)
+                    port.Open()
+                    peer.Open()
+                    peer.ReadTimeout = 2000
+                    Dim device = CType(GetType(Roborun).GetProperty("device", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), RoboRunDevice)
+                    GetType(RoboRunDevice).GetField("_currentPort", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(device, port)
+                    Dim panel = CType(form.Controls.Find("ctrlTrackSensorRun", True)(0), TrackSensorRunControl)
+                    Dim led = Find(Of LedIndicatorList)(panel)(0).Items(1)
+                    Dim click = GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance)
 
-            click.Invoke(led, {EventArgs.Empty})
-            Assert.Equal("!D1 2", peer.ReadTo(vbCr))
-            panel.HandleCommand(Reply("DO=2"))
-            click.Invoke(led, {EventArgs.Empty})
-            Assert.Equal("!D0 2", peer.ReadTo(vbCr))
-        End Using
+                    click.Invoke(led, {EventArgs.Empty})
+                    Assert.Equal("!D1 2", peer.ReadTo(vbCr))
+                    panel.HandleCommand(Reply("DO=2"))
+                    click.Invoke(led, {EventArgs.Empty})
+                    Assert.Equal("!D0 2", peer.ReadTo(vbCr))
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
@@ -79,8 +85,11 @@ Public Class RunTests
 
     <Fact>
     Public Sub LedIndicatorListValueSetsOneLedPerBit()
-        Dim list As New LedIndicatorList With {.Count = 3}
-        list.Value = &H80000005
-        Assert.Equal(New LedStates() {LedStates.On, LedStates.Off, LedStates.On}, list.Items.Select(Function(l) l.State).ToArray())
+        OnUiThread(
+            Sub()
+                Dim list As New LedIndicatorList With {.Count = 3}
+                list.Value = &H80000005
+                Assert.Equal(New LedStates() {LedStates.On, LedStates.Off, LedStates.On}, list.Items.Select(Function(l) l.State).ToArray())
+            End Sub)
     End Sub
 End Class

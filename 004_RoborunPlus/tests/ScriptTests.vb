@@ -20,7 +20,7 @@ Public Class ScriptTests
     End Function
 
     ''' <summary>
-    ''' One Roborun for the class on one UI thread (Mono's WinForms takes one), on the program
+    ''' One Roborun for the class on the tests' UI thread, on the program
     ''' port; the peer answers each line the program sends with Answer(line).
     ''' </summary>
     Public Class Sensor
@@ -29,24 +29,19 @@ Public Class ScriptTests
         Public Answer As Func(Of String, String) = Function(line) Nothing
         Public ReadOnly Received As New List(Of String)
         Private ReadOnly peer As New SerialPort(TestPorts.PeerPort, DeviceHelper.BaudRate)
-        Private ReadOnly ui, reader As Thread
+        Private ReadOnly reader As Thread
         Private stopPeer As Boolean
 
         Public Sub New()
-            Dim ready As New ManualResetEvent(False)
-            ui = New Thread(Sub()
-                                Form = New Roborun()
-                                Member(Form, "device").SetPort(TestPorts.ProgramPort)
-                                AddHandler Form.Shown, Sub() ready.Set()
-                                Application.Run(Form)
-                            End Sub)
-            ui.SetApartmentState(ApartmentState.STA)
             peer.Open()
             reader = New Thread(AddressOf ReadPeer)
             reader.Start()
-            ui.Start()
-            ready.WaitOne(30000)
-            Thread.Sleep(1000)
+            OnUiThread(Sub()
+                           Form = New Roborun()
+                           Form.device.SetPort(TestPorts.ProgramPort)
+                           Form.Show()
+                           Pump(Function() False, 1000)
+                       End Sub)
         End Sub
 
         Private Sub ReadPeer()
@@ -73,12 +68,11 @@ Public Class ScriptTests
             stopPeer = True
             ' Disposed rather than closed, so no save prompt comes up for the edited script;
             ' isFormClosed keeps the unplug from showing the lost-sensor dialog, as on a close.
-            Form.Invoke(Sub()
-                            GetType(Roborun).GetField("isFormClosed", Flags).SetValue(Form, True)
-                            Member(Form, "device").Disconnect()
-                            Form.Dispose()
-                        End Sub)
-            ui.Join(10000)
+            OnUiThread(Sub()
+                           GetType(Roborun).GetField("isFormClosed", Flags).SetValue(Form, True)
+                           Form.device.Disconnect()
+                           Form.Dispose()
+                       End Sub)
             reader.Join()
             peer.Close()
         End Sub
@@ -93,19 +87,19 @@ Public Class ScriptTests
 
     ''' <summary>Runs the download worker on the UI thread and gives the error it ended with.</summary>
     Private Function Download(ByVal lines As String()) As Exception
-        Dim done As New ManualResetEvent(False)
         Dim result As Exception = Nothing
-        Dim worker As ComponentModel.BackgroundWorker = Member(sensorFixture.Form, "workerDownloadCode")
-        Dim completed As ComponentModel.RunWorkerCompletedEventHandler = Sub(s, e)
-                                                                             result = e.Error
-                                                                             done.Set()
-                                                                         End Sub
-        sensorFixture.Form.Invoke(Sub()
-                                      AddHandler worker.RunWorkerCompleted, completed
-                                      worker.RunWorkerAsync(New List(Of String)(lines))
-                                  End Sub)
-        Assert.True(done.WaitOne(20000))
-        sensorFixture.Form.Invoke(Sub() RemoveHandler worker.RunWorkerCompleted, completed)
+        OnUiThread(Sub()
+                       Dim done = False
+                       Dim worker = sensorFixture.Form.workerDownloadCode
+                       Dim completed As ComponentModel.RunWorkerCompletedEventHandler = Sub(s, e)
+                                                                                            result = e.Error
+                                                                                            done = True
+                                                                                        End Sub
+                       AddHandler worker.RunWorkerCompleted, completed
+                       worker.RunWorkerAsync(New List(Of String)(lines))
+                       Assert.True(Pump(Function() done, 20000))
+                       RemoveHandler worker.RunWorkerCompleted, completed
+                   End Sub)
         Return result
     End Function
 
@@ -124,24 +118,26 @@ Public Class ScriptTests
     <Fact>
     Public Sub InspectedArrayShowsItsValuesInBrackets()
         sensorFixture.Answer = Function(line) If(line.StartsWith("?MBV"), "MBV=5:7", Nothing)
-        Dim editor As Control = Member(sensorFixture.Form, "syntaxEditor")
-        sensorFixture.Form.Invoke(Sub()
-                               CType(Member(sensorFixture.Form, "tabMain"), TabControl).SelectedTab = Member(sensorFixture.Form, "tpSyntax")
-                               Dim text = editor.Controls.OfType(Of TextBox)().First()
-                               text.Text = "dim count as integer" & vbCrLf & "dim speed[3] as integer"
-                               text.SelectionStart = text.Text.IndexOf("speed")
-                               Member(editor, "set_IsInspectingVariables", True)
-                           End Sub)
-        Thread.Sleep(1500)
-        Dim hint As String = sensorFixture.Form.Invoke(Function() editor.Controls.OfType(Of StatusStrip)().First().Items(1).Text)
+        Dim editor = sensorFixture.Form.syntaxEditor
+        Dim hint As String = Nothing
+        OnUiThread(Sub()
+                       sensorFixture.Form.tabMain.SelectedTab = sensorFixture.Form.tpSyntax
+                       Dim text = editor.Controls.OfType(Of TextBox)().First()
+                       text.Text = "dim count as integer" & vbCrLf & "dim speed[3] as integer"
+                       text.SelectionStart = text.Text.IndexOf("speed")
+                       editor.IsInspectingVariables = True
+                       Pump(Function() False, 1500)
+                       hint = editor.Controls.OfType(Of StatusStrip)().First().Items(1).Text
+                   End Sub)
         Assert.Contains("?MBV 1 3", sensorFixture.Received)
         Assert.Equal("speed Integer [3] = [5, 7, ...]", hint)
     End Sub
 
     <Fact>
     Public Sub ConstantsAnswersAreSavedWithAliasesAndReadBack()
-        Dim saved As String = sensorFixture.Form.Invoke(
-            Function()
+        Dim saved As String = Nothing
+        OnUiThread(
+            Sub()
                 For Each reply In {"|~=FL:0:6", "|!=R:12", "|?=ABCDEF:50:30", "|?=bad"}
                     Dim i = reply.IndexOf("=")
                     Member(sensorFixture.Form, "HandleConstantsCommands", New DeviceCommandEventArgs(reply, reply.Substring(0, i), reply.Substring(i + 1)))
@@ -151,8 +147,8 @@ Public Class ScriptTests
                 Dim xml As String = settings("ConstantsList")
                 settings("ConstantsList") = ""
                 settings.Save()
-                Return xml
-            End Function)
+                saved = xml
+            End Sub)
 
         Dim list = CompilerConstantsList.FromXmlString(saved)
         Assert.Equal(0, list.ConfigList.List("_FL"))
