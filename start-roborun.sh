@@ -9,6 +9,12 @@ export MONO_IOMAP=all
 if [ "${1:-}" = "--emulator" ]; then
     preload=$(stubs/nullmodem/nullmodem.sh start | sed 's/^export LD_PRELOAD=//') || exit 1
     trap 'stubs/nullmodem/nullmodem.sh stop' EXIT
+    # X keeps its cookie under the host name: the renamed host gets a copy that fits any name.
+    if [ -n "${DISPLAY:-}" ] && command -v xauth >/dev/null; then
+        auth=$(mktemp)
+        xauth nlist "$DISPLAY" | sed 's/^..../ffff/' | xauth -f "$auth" nmerge - 2>/dev/null
+        export XAUTHORITY=$auth
+    fi
     unshare -u sh -c 'hostname IP700 && LD_PRELOAD="$1" mono "$0"' "$exe" "$preload"
 else
     mono "$exe"
