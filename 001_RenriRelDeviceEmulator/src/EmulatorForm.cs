@@ -136,7 +136,7 @@ namespace RenriRel.DeviceEmulator
                     txtLog.SelectionColor = Color.Black;
                     break;
             }
-            txtLog.AppendText(text);
+            txtLog.AppendText(text.Replace("\r\n", "\n").Replace('\r', '\n'));
 
             txtLog.Select(txtLog.TextLength, 0);
             txtLog.ScrollToCaret();
