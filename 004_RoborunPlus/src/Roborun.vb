@@ -201,8 +201,6 @@ Partial Public Class Roborun
         If My.Settings.UpgradeRequired Then
             My.Settings.Upgrade()
             My.Settings.UpgradeRequired = False
-            ' Mono saves a setting still at its default as blank: each one is set to itself so its default is kept.
-            For Each p As System.Configuration.SettingsProperty In My.Settings.Properties : My.Settings(p.Name) = My.Settings(p.Name) : Next
             My.Settings.Save()
         End If
 

@@ -85,6 +85,8 @@ Public Class DeviceTests
     <Fact>
     Public Sub RoborunSavesItsSettingsOnCloseAndReadsThemBack()
         OnUiThread(Sub()
+                       ' As after an earlier run: the settings were already upgraded once.
+                       Settings.UpgradeRequired = False
                        Settings.DeviceUnlockKey = "4242"
                        Settings.TreeAliasesString = "din1=Start"
                        ' On a fixed port, as a user who picked it; the peer end stays closed.

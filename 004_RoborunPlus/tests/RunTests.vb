@@ -45,6 +45,15 @@ Public Class RunTests
             End Sub)
     End Sub
 
+    ''' <summary>The next "!D" line the peer reads; discovery probes from other devices are skipped.</summary>
+    Private Shared Function NextOutputCommand(ByVal peer As SerialPort) As String
+        Dim line As String
+        Do
+            line = peer.ReadTo(vbCr)
+        Loop Until line.StartsWith("!D")
+        Return line
+    End Function
+
     <Fact>
     Public Sub LedClickTogglesTheOutputThroughRoborun()
         OnUiThread(
@@ -60,10 +69,10 @@ Public Class RunTests
                     Dim click = GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance)
 
                     click.Invoke(led, {EventArgs.Empty})
-                    Assert.Equal("!D1 2", peer.ReadTo(vbCr))
+                    Assert.Equal("!D1 2", NextOutputCommand(peer))
                     panel.HandleCommand(Reply("DO=2"))
                     click.Invoke(led, {EventArgs.Empty})
-                    Assert.Equal("!D0 2", peer.ReadTo(vbCr))
+                    Assert.Equal("!D0 2", NextOutputCommand(peer))
                 End Using
             End Sub)
     End Sub

@@ -13,6 +13,15 @@ Namespace My
             End Get
         End Property
 
+        ' Mono saves a setting still at its default as blank: each one is set to itself first, so
+        ' its default is kept.
+        Public Overrides Sub Save()
+            For Each p As Global.System.Configuration.SettingsProperty In Me.Properties
+                Me(p.Name) = Me(p.Name)
+            Next
+            MyBase.Save()
+        End Sub
+
         <Global.System.Configuration.UserScopedSettingAttribute()> _
         <Global.System.Configuration.DefaultSettingValueAttribute("0")> _
         Public Property StatupTabPage() As Integer
