@@ -136,7 +136,8 @@ namespace RenriRel.DeviceEmulator
                     txtLog.SelectionColor = Color.Black;
                     break;
             }
-            txtLog.AppendText(text);
+            // Mono's text box breaks lines only at "\n": a lone "\r" made one ever longer line, re-measured on each append.
+            txtLog.AppendText(text.Replace("\r\n", "\n").Replace('\r', '\n'));
 
             txtLog.Select(txtLog.TextLength, 0);
             txtLog.ScrollToCaret();
