@@ -1,8 +1,8 @@
 Namespace TreeDesigner.UserControls
 
     ''' <summary>
-    ''' A read-only console view. Text is appended as it arrives; the oldest lines are dropped past
-    ''' MaxLines.
+    ''' A read-only console view. Text is appended as it arrives; past MaxLines the oldest lines are
+    ''' dropped down to half of it, so the whole text is not rebuilt on every append.
     ''' </summary>
     Public Class LogViewerControl
         Inherits UserControl
@@ -47,7 +47,7 @@ Namespace TreeDesigner.UserControls
             text = text.Replace(vbCrLf, vbCr).Replace(vbLf, vbCr).Replace(vbCr, vbCrLf)
             txtLog.AppendText(text)
             If txtLog.Lines.Length > MaxLines Then
-                txtLog.Lines = txtLog.Lines.Skip(txtLog.Lines.Length - MaxLines).ToArray()
+                txtLog.Lines = txtLog.Lines.Skip(txtLog.Lines.Length - MaxLines \ 2).ToArray()
                 txtLog.SelectionStart = txtLog.TextLength
                 txtLog.ScrollToCaret()
             End If
