@@ -136,6 +136,7 @@ namespace RenriRel.DeviceEmulator
                     txtLog.SelectionColor = Color.Black;
                     break;
             }
+            // Mono's text box breaks lines only at "\n": a lone "\r" made one ever longer line, re-measured on each append.
             txtLog.AppendText(text.Replace("\r\n", "\n").Replace('\r', '\n'));
 
             txtLog.Select(txtLog.TextLength, 0);
