@@ -45,12 +45,12 @@ Public Class RunTests
             End Sub)
     End Sub
 
-    ''' <summary>The next "!D" line the peer reads; discovery probes from other devices are skipped.</summary>
+    ''' <summary>The next "!" command the peer reads; discovery probes from other devices are skipped.</summary>
     Private Shared Function NextOutputCommand(ByVal peer As SerialPort) As String
         Dim line As String
         Do
             line = peer.ReadTo(vbCr)
-        Loop Until line.StartsWith("!D")
+        Loop Until line.StartsWith("!")
         Return line
     End Function
 
@@ -73,6 +73,11 @@ Public Class RunTests
                     panel.HandleCommand(Reply("DO=2"))
                     click.Invoke(led, {EventArgs.Empty})
                     Assert.Equal("!D0 2", NextOutputCommand(peer))
+
+                    ' The emergency stop (hidden on the form) stops the drive and shows it.
+                    click.Invoke(form.btnEmergencyStop, {EventArgs.Empty})
+                    Assert.Equal("!EX", NextOutputCommand(peer))
+                    Assert.Equal("Stopped", form.btnEmergencyStop.ImageKey)
                 End Using
             End Sub)
     End Sub
