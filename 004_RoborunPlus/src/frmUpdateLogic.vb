@@ -269,6 +269,8 @@ Public Class frmUpdateLogic
             System.Threading.Thread.Sleep(50)
         End While
 
+        ' The utility may exit before its last lines are read: WaitForExit also waits for the output to end.
+        myProcess.WaitForExit()
         myProcess.Close()
         System.Threading.Thread.Sleep(100)
 
