@@ -34,7 +34,7 @@ Public Class ScriptTests
 
         Public Sub New()
             peer.Open()
-            reader = New Thread(AddressOf ReadPeer)
+            reader = New Thread(AddressOf ReadPeer) With {.IsBackground = True}
             reader.Start()
             OnUiThread(Sub()
                            Form = New Roborun()

@@ -14,7 +14,6 @@ Module TestUi
         SyncLock Work
             If UiThread Is Nothing Then
                 UiThread = New Thread(Sub()
-                                          SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
                                           For Each a In Work.GetConsumingEnumerable()
                                               a()
                                           Next
@@ -28,6 +27,7 @@ Module TestUi
         Dim done As New ManualResetEvent(False)
         Work.Add(Sub()
                      Try
+                         If SynchronizationContext.Current Is Nothing Then SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
                          body()
                      Catch ex As Exception
                          failure = ex
