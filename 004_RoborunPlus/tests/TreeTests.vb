@@ -38,6 +38,7 @@ Public Class TreeTests
                 Dim tree = LoadFlw100(listener)
                 Dim watchdog = tree.Nodes(0).Nodes(1).Nodes(0).Nodes(0)
                 Assert.True(listener.ProcessCommand("~C380=25", False))
+                Assert.True(listener.ProcessCommand("~C370=1", False))
                 Assert.False(listener.ProcessCommand("~C999=1", False))
                 Assert.Equal("25", TreeHelper.GetNodeStringValue(watchdog))
                 Assert.Empty(TreeHelper.GetSetCommands(tree, True, True))
@@ -45,6 +46,9 @@ Public Class TreeTests
                 Assert.Equal({"^C40 50"}, TreeHelper.GetSetCommands(tree, True, True).Cast(Of String))
                 ' Sending marks the nodes unchanged.
                 Assert.Empty(TreeHelper.GetSetCommands(tree, True, True))
+                ' A pick in a list counts as changed, whether or not the list commits it (a keyboard pick under Mono doesn't).
+                CType(tree.Nodes(0).Nodes(0).Nodes(0).Control, ComboBox).SelectedIndex = 3
+                Assert.Equal({"^C370 3"}, TreeHelper.GetSetCommands(tree, True, True).Cast(Of String))
                 Assert.Contains("^C380 25", TreeHelper.GetSetCommands(tree, False, False).Cast(Of String))
             End Sub)
     End Sub

@@ -22,7 +22,7 @@ Namespace TreeHelpers.Controls
             For Each item As LookupItem In items
                 combo.Items.Add(item)
             Next
-            AddHandler combo.SelectionChangeCommitted, Sub() Changed = True
+            AddHandler combo.SelectedIndexChanged, Sub() If Not setting Then Changed = True
             Controls.Add(combo)
             For Each channel As String In channels.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
                 Dim box As New CheckBox With {.Text = channel.Trim(), .AutoSize = True}

@@ -7,6 +7,8 @@ Namespace TreeHelpers.Controls
         Inherits ComboBox
         Implements INodeControl
 
+        Private setting As Boolean
+
         Public Sub New(ByVal items As List(Of LookupItem), ByVal defaultValue As Integer)
             DropDownStyle = ComboBoxStyle.DropDownList
             Width = 140
@@ -26,15 +28,17 @@ Namespace TreeHelpers.Controls
                 Return item.Value.ToString()
             End Get
             Set(ByVal value As String)
+                setting = True
                 SelectedItem = Items.OfType(Of LookupItem)().FirstOrDefault(Function(i) i.Value.ToString() = value.Trim())
+                setting = False
             End Set
         End Property
 
         Public Property Changed As Boolean Implements INodeControl.Changed
 
-        Protected Overrides Sub OnSelectionChangeCommitted(ByVal e As EventArgs)
-            MyBase.OnSelectionChangeCommitted(e)
-            Changed = True
+        Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
+            MyBase.OnSelectedIndexChanged(e)
+            If Not setting Then Changed = True
         End Sub
     End Class
 
