@@ -91,11 +91,11 @@ Public MustInherit Class RunControlBase
 
     ''' <summary>
     ''' The stream stops when the sensor restarts or another program sends "# c": with no reply
-    ''' for two seconds the query is sent again.
+    ''' for two seconds the query is sent again, by the panel that is shown only.
     ''' </summary>
     Private Sub timerCheck_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timerCheck.Tick
         ' UpdateRunTab sends only in the run tab, online, with a known board.
-        If form IsNot Nothing AndAlso DateTime.Now.Subtract(lastReply).TotalMilliseconds > 2000 Then
+        If form IsNot Nothing AndAlso Visible AndAlso DateTime.Now.Subtract(lastReply).TotalMilliseconds > 2000 Then
             form.UpdateRunTab()
         End If
     End Sub
