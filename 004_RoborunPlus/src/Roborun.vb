@@ -25,6 +25,8 @@ Partial Public Class Roborun
     ''' </summary>
     Private Const firmwarePrefix As String = "Firmware: "
     Private isFormClosed As Boolean = False
+    ' The device emulator Form1_Load opens on the IP700 machine; it goes when RoborunPlus closes.
+    Private ef As RenriRel.DeviceEmulator.EmulatorForm
 
     Private isUpdatingFirmware As Boolean = False
 
@@ -430,7 +432,7 @@ Partial Public Class Roborun
 
         If My.Computer.Name.ToUpper = "IP700" Then
 
-            Dim ef = New RenriRel.DeviceEmulator.EmulatorForm()
+            ef = New RenriRel.DeviceEmulator.EmulatorForm()
             ef.Show()
 
         End If
@@ -444,6 +446,7 @@ Partial Public Class Roborun
         isFormClosed = True
         SaveSettings()
         device.Disconnect()
+        If ef IsNot Nothing Then ef.Dispose()
 
     End Sub
 
