@@ -16,6 +16,8 @@ namespace RenriRel.DeviceEmulator
             if (disposing && (components != null))
             {
                 components.Dispose();
+                // Mono's NotifyIcon does not join the container it is made with.
+                notifyEmulator.Dispose();
             }
             base.Dispose(disposing);
         }

@@ -189,12 +189,11 @@ namespace RenriRel.DeviceEmulator
         }
 
         /// <summary>
-        /// Closes the port and takes the tray icon away when the form really closes.
+        /// Closes the port when the form really closes.
         /// </summary>
         private void frmEmulator_FormClosed(object sender, FormClosedEventArgs e)
         {
             emulator.Disconnect();
-            notifyEmulator.Dispose();
         }
 
         #endregion
