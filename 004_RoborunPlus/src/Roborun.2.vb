@@ -61,13 +61,14 @@ Partial Public Class Roborun
          tabMain.SuspendLayout()
          Dim selectedIndex As Integer = tabMain.SelectedIndex
          ' The new run tab is inserted at the old one's position before the old one is removed,
-         ' keeping tab order. Removal shifts indexes, so the selection is restored afterwards.
+         ' keeping tab order. A selected old tab is deselected first, so that restoring the selection
+         ' afterwards selects the new one.
          If controlBoard.StartsWith("FLW", StringComparison.CurrentCultureIgnoreCase) Then
             If Not tabMain.TabPages.Contains(tpFlowSensorRun) Then
                Dim index As Integer = tabMain.TabPages.IndexOf(tpTrackSensorRun)
                tabMain.TabPages.Insert(index, tpFlowSensorRun)
                If index = selectedIndex Then
-                  tabMain.SelectedIndex = selectedIndex
+                  tabMain.SelectedIndex = -1
                End If
                tabMain.TabPages.Remove(tpTrackSensorRun)
                currentRunControl = ctrlFlowSensorRun
@@ -77,7 +78,7 @@ Partial Public Class Roborun
                Dim index As Integer = tabMain.TabPages.IndexOf(tpFlowSensorRun)
                tabMain.TabPages.Insert(index, tpTrackSensorRun)
                If index = selectedIndex Then
-                  tabMain.SelectedIndex = selectedIndex
+                  tabMain.SelectedIndex = -1
                End If
                tabMain.TabPages.Remove(tpFlowSensorRun)
                currentRunControl = ctrlTrackSensorRun

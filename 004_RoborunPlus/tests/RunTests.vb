@@ -45,6 +45,25 @@ Public Class RunTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub BoardChangeOnTheRunTabShowsTheNewRunView()
+        OnUiThread(
+            Sub()
+                Using form As New Roborun()
+                    ' Offline, as a user who picks the board by hand; no sensor was found.
+                    form.Show()
+                    Application.DoEvents()
+                    form.chkWorkOffline.Checked = True
+                    form.tabMain.SelectedTab = form.tpTrackSensorRun
+                    form.ddlPowerBoard.SelectedItem = "FLW100"
+                    GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.ddlPowerBoard, {EventArgs.Empty})
+                    Application.DoEvents()
+                    Assert.Same(form.tpFlowSensorRun, form.tabMain.SelectedTab)
+                    Assert.True(form.tpFlowSensorRun.Visible)
+                End Using
+            End Sub)
+    End Sub
+
     ''' <summary>The next "!" command the peer reads; discovery probes from other devices are skipped.</summary>
     Private Shared Function NextOutputCommand(ByVal peer As SerialPort) As String
         Dim line As String
