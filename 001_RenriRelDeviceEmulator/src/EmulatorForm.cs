@@ -430,8 +430,8 @@ namespace RenriRel.DeviceEmulator
             if (!chkEmulate.Checked)
                 timerSend.Enabled = false;
             
-            // The send timer only starts while connected.
-            if (emulator.IsConnected)
+            // The send timer only starts while connected, with emulation on.
+            if (emulator.IsConnected && chkEmulate.Checked)
             {
                 timerSend.Enabled = chkTimer.Checked;
             }
@@ -642,6 +642,7 @@ namespace RenriRel.DeviceEmulator
                         response.AppendFormat("{0}:", rand.Next(-500, 500));
                         response.AppendFormat("{0}", rand.Next(-500, 500));
                         SendCommand(response.ToString());
+                        response.Clear();
                     }
                     // y carries over between commands. Each gets the previous y plus a step
                     // growing by 40, and y is then multiplied by 10 for any command except "T".

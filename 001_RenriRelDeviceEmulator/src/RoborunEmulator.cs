@@ -181,12 +181,14 @@ namespace RenriRel.DeviceEmulator
                 {
                     try
                     {
-                        // A failed read is swallowed and leaves data empty, so the loop just waits
-                        // and polls again.
+                        // A failed read (the device unplugged or the port gone) ends the worker as
+                        // cancelled, so RunWorkerCompleted closes the port and raises Disconnected.
                         if (CurrentPort.BytesToRead > 0) data = CurrentPort.ReadExisting();
                     }
                     catch
                     {
+                        e.Cancel = true;
+                        return;
                     }
                 }
 
@@ -220,11 +222,11 @@ namespace RenriRel.DeviceEmulator
                             string[] lines = currentLine.Split('\r');
                             int count = lines.Length - 1;
                             // When the buffer ends with "\r", the last element is the empty string
-                            // after it. Counting all elements then also raises an empty command.
+                            // after it, which is no command, so it is not counted either.
                             if (currentLine.EndsWith("\r"))
                             {
                                 currentLine = "";
-                                count = lines.Length;
+                                count = lines.Length - 1;
                             }
                             else
                                 currentLine = lines[lines.Length - 1];
@@ -314,6 +316,9 @@ namespace RenriRel.DeviceEmulator
 
         protected override void Dispose(bool disposing)
         {
+            // Stops the worker and closes the port, so a component disposed while connected
+            // does not keep the port held.
+            if (disposing) Disconnect();
             if (disposing && components != null)
             {
                 components.Dispose();

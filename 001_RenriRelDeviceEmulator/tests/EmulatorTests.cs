@@ -83,6 +83,26 @@ namespace RenriRel.DeviceEmulator.Tests
         }
 
         [Fact]
+        public void CommandsEndingAReadRaiseNoEmptyCommand()
+        {
+            string got = "";
+            F<RoborunEmulator>("emulator").CommandReceived += (s, e) => got += "[" + e.Data + "]";
+            host.Write("?trn\r?fid\r");
+            Read(1000);
+            Assert.Equal("[?trn][?fid]", got);
+        }
+
+        // A port that fails under the emulator (the device unplugged) ends the worker with Disconnected.
+        [Fact]
+        public void PortFailureRaisesDisconnected()
+        {
+            RoborunEmulator emulator = F<RoborunEmulator>("emulator");
+            Func<string, object> field = n => typeof(RoborunEmulator).GetField(n, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(emulator);
+            lock (field("WriteLock")) ((SerialPort)field("CurrentPort")).Close();
+            Assert.True(Pump(() => F<RichTextBox>("txtLog").Text.Contains("Disconnected from " + EmulatorPort + "."), 2000));
+        }
+
+        [Fact]
         public void EmulationOffAnswersOnlyTheAlwaysQueries()
         {
             F<CheckBox>("chkEmulate").Checked = false;
@@ -100,6 +120,14 @@ namespace RenriRel.DeviceEmulator.Tests
             host.Write("# c\r");
             Read(300);
             Assert.Equal("", Read(500));
+        }
+
+        // MZ gets its 16-value payload, then a sine reply of its own.
+        [Fact]
+        public void ChartMzRepliesPayloadThenSine()
+        {
+            host.Write("?mz_# 10\r");
+            Assert.Matches(new Regex(@"(^|\r)MZ=(-?\d+:){15}-?\d+\rMZ=(-?\d+):\3:\3:\3:\3\r"), Read(1000));
         }
 
         [Fact]
