@@ -122,7 +122,7 @@ namespace Evrelio.Geometry2D
                 return false;
 
             // The loop stops at the first pair that differs, and only returns true once the last
-            // pair has matched.
+            // pair has matched; two empty lists are equal.
             for (int i = 0; i < points.Count; i++)
             {
                 if (!IsApproxEqualTo(list[i], points[i], tolerance)) break;
@@ -132,7 +132,7 @@ namespace Evrelio.Geometry2D
                 }
             }
 
-            return false;
+            return points.Count == 0;
         }
     }
 }

@@ -89,8 +89,8 @@ namespace Evrelio.Geometry2D
                 var xCoordinate = double.MaxValue;
                 foreach (var slice in slices)
                 {
-                    // Shapes that are neither Segment2D nor Arc2D contribute default(Point2D)
-                    // here, so their start and end count as that default point.
+                    // Shapes that are neither Segment2D nor Arc2D have no start and end to align
+                    // with, so they are skipped.
                     var startPoint = default(Point2D);
                     var endPoint = default(Point2D);
 
@@ -105,6 +105,7 @@ namespace Evrelio.Geometry2D
                         startPoint = ((Arc2D)shape).GetStartPoint();
                         endPoint = ((Arc2D)shape).GetEndPoint();
                     }
+                    else continue;
 
                     // X and Y are tracked independently: the nearest Y may come from one slice and
                     // the nearest X from another, giving a point aligned with both.
@@ -129,11 +130,9 @@ namespace Evrelio.Geometry2D
                     snappingInfo.SnappingType = snappingInfo.SnappingType | Point2DSnappingType.VerticalAxis;
                 }
                 snappingInfo.TargetPoint = snappedPoint;
-                // When either axis option is on, this branch always returns, so line snapping in
-                // the else branch is never tried in that case.
-                return snappingInfo;
+                // Only an axis hit returns here; otherwise line snapping below is tried.
+                if (snappingInfo.SnappingType != Point2DSnappingType.None) return snappingInfo;
             }
-            else
             {
                 snappingInfo = new Point2DSnappingInfo
                 {
@@ -236,12 +235,12 @@ namespace Evrelio.Geometry2D
                         }
                     }
                 }
-                // Intersection proximity uses a fixed tolerance of 10 in the units Approximation
-                // compares, not the screen-based PointSnappingDistance.
-                if (interception.Any(o => Approximation.IsApproxEqualTo(o, pt, 10)))
+                // Intersection proximity uses the screen-based PointSnappingDistance turned into
+                // world units.
+                if (interception.Any(o => Approximation.IsApproxEqualTo(o, pt, Options.PointSnappingDistance / Transformer.ZoomToViewPort(1))))
                 {
                     snappingInfo.SnappingType = Point2DSnappingType.Intersections;
-                    snappingInfo.TargetPoint = interception.FirstOrDefault(o => Approximation.IsApproxEqualTo(o, pt, 10));
+                    snappingInfo.TargetPoint = interception.FirstOrDefault(o => Approximation.IsApproxEqualTo(o, pt, Options.PointSnappingDistance / Transformer.ZoomToViewPort(1)));
 
                     return snappingInfo;
                 }
@@ -291,6 +290,7 @@ namespace Evrelio.Geometry2D
                         shapeStart = ((Arc2D)shape).GetStartPoint();
                         shapeEnd = ((Arc2D)shape).GetEndPoint();
                     }
+                    else continue;
 
                     if (yCoordinate == double.MaxValue || Math.Abs(shapeStart.Y - pt.Y) < Math.Abs(yCoordinate - pt.Y)) yCoordinate = shapeStart.Y;
                     if (yCoordinate == double.MaxValue || Math.Abs(shapeEnd.Y - pt.Y) < Math.Abs(yCoordinate - pt.Y)) yCoordinate = shapeEnd.Y;
@@ -311,9 +311,8 @@ namespace Evrelio.Geometry2D
                     snappingInfo.SnappingType = snappingInfo.SnappingType | Point2DSnappingType.VerticalAxis;
                 }
                 snappingInfo.TargetPoint = snappedPoint;
-                return snappingInfo;
+                if (snappingInfo.SnappingType != Point2DSnappingType.None) return snappingInfo;
             }
-            else
             {
                 snappingInfo = new Point2DSnappingInfo
                 {
@@ -541,12 +540,13 @@ namespace Evrelio.Geometry2D
 
             if (Options.SnapToPoints)
             {
-                // Every point within tolerance overwrites the result, so the last qualifying point
-                // in enumeration order wins, not the nearest.
+                // The nearest point within tolerance wins; on a tie the first one seen.
+                var minDistance = double.MaxValue;
                 foreach (var point in points)
                 {
-                    if (Transformer.ZoomToViewPort(Math.Abs((point - pt).GetLength())) <= Options.PointSnappingDistance)
+                    if (Transformer.ZoomToViewPort(Math.Abs((point - pt).GetLength())) <= Options.PointSnappingDistance && (point - pt).GetLength() < minDistance)
                     {
+                        minDistance = (point - pt).GetLength();
                         snappingInfo.TargetPoint = point;
                         snappingInfo.SnappingType = Point2DSnappingType.StartPoint;
                     }
@@ -566,7 +566,7 @@ namespace Evrelio.Geometry2D
                 if (xCoordinate == double.MaxValue || Math.Abs(point.X - pt.X) < Math.Abs(xCoordinate - pt.X)) xCoordinate = point.X;
             }
 
-            var snappedPoint = pt;
+            var snappedPoint = snappingInfo.TargetPoint;
             if (Options.SnapToHorizontalAxis && yCoordinate != double.MaxValue && Transformer.ZoomToViewPort(Math.Abs(yCoordinate - pt.Y)) <= Options.PointSnappingDistance)
             {
                 snappedPoint.Y = yCoordinate;
@@ -611,10 +611,11 @@ namespace Evrelio.Geometry2D
                         continue;
                     }
                     // The non-short-circuit | evaluates Intersects first so its out values are
-                    // filled before isCollinear is read; && binds tighter than ||.
+                    // filled before isCollinear is read; the crossing is kept only when it lies
+                    // inside both segments, else the cursor's projection is used.
                     if (!currentProjectionLine.Intersects(secondLine, Approximation.DefaultTolerance, out projection, out isCollinear) |
-                        isCollinear || new Segment2D(secondLine.Start, secondLine.End).Contains(projection)
-                        && new Segment2D(currentProjectionLine.Start, currentProjectionLine.End).Contains(projection)) projection = Util2D.GetProjection(aSlice.Start, aSlice.End, pt);
+                        isCollinear || !(new Segment2D(secondLine.Start, secondLine.End).Contains(projection)
+                        && new Segment2D(currentProjectionLine.Start, currentProjectionLine.End).Contains(projection))) projection = Util2D.GetProjection(aSlice.Start, aSlice.End, pt);
                     // Angles are normalised to 0..360 degrees; equal directions from the
                     // projection to both ends mean the point lies outside the segment, so it is
                     // skipped.

@@ -1253,18 +1253,18 @@ namespace Evrelio.Geometry2D
 						int conditionA = slices[i].GetRemovalPriority();
 						int conditionB = slices[j].GetRemovalPriority();
 
-						// When j has the lower priority, j is removed and the scan goes on with
-						// the same i. On a tie or a higher priority, i is removed instead.
-						if(conditionB < conditionA)
+						// When j has the higher priority, j is removed and the scan goes on with
+						// the same i. On a tie or a lower priority, i is removed instead.
+						if(conditionB > conditionA)
 						{
-							//A is additional slice (e.g. probing or text adorner)
+							//B is additional slice (e.g. probing or text adorner)
 							slices.RemoveAt(j);
 							j--;
 							continue;
 						}
 						else
 						{
-							//B is additional slice (e.g. probing or text adorner)
+							//A is additional slice (e.g. probing or text adorner)
 							slices.RemoveAt(i);
 							// After i is removed, the next element slides into index i.
 							// Decrementing i and breaking makes the outer loop rescan from that

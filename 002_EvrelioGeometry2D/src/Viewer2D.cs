@@ -224,7 +224,7 @@ namespace Evrelio.Geometry2D
       Offset = new Point2D(0, 0);
 
       // Takes in account a margin of 30 pixels around the viewer, or 10% of the view area
-      var innerBounds = (Rectangle2D)Bounds;
+      var innerBounds = (Rectangle2D)ClientRectangle;
       // The margin is the smaller of spacing and spacingPercent of the shorter side. For an
       // 800x600 view: min(30, 80, 60) = 30. The value is negated so the bounds shrink.
       var area = -Math.Min(spacing, Math.Min(innerBounds.Width * spacingPercent / 100.0, innerBounds.Height * spacingPercent / 100.0));
@@ -445,6 +445,8 @@ namespace Evrelio.Geometry2D
 
       var w = new SolidBrush(color);
       g.DrawString(message, f, w, x, y);
+      f.Dispose();
+      w.Dispose();
 
       return y + s.Height;
     }

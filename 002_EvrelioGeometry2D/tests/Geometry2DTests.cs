@@ -142,6 +142,20 @@ namespace Evrelio.Geometry2D.Tests
       Assert.Single(list);
     }
 
+    private class Adorner : Slice2D
+    {
+      public Adorner(Point2D start, Point2D end) : base(start, end) { }
+      public override int GetRemovalPriority() { return 1; }
+    }
+
+    [Fact]
+    public void RemoveDuplicates_RemovesTheHigherPriority()
+    {
+      var list = new List<Slice2D> { new Adorner(P(0, 0), P(10, 0)), new Slice2D(P(0, 0), P(10, 0)) };
+      list.RemoveDuplicates();
+      Assert.IsNotType<Adorner>(Assert.Single(list));
+    }
+
     [Fact]
     public void CircleSegmentIntersection_UsesPrecisionAtSegmentEnds()
     {
@@ -201,6 +215,26 @@ namespace Evrelio.Geometry2D.Tests
         info = snapper.Snap(slices, new PointF(300, 5), P(0, 0));
         Assert.True(info.SnappingType == Point2DSnappingType.Horizontal && info.TargetPoint == P(30, 0));
       }
+    }
+
+    [Fact]
+    public void Snapper_AxisMissFallsThroughPointHitAndCrossingKept()
+    {
+      // No axis alignment near: line snapping is still tried.
+      var diagonal = new List<Slice2D> { new Slice2D(P(0, 0), P(100, 100)) };
+      var axisLine = new Point2DSnapper(null, new SnappingOptions(Point2DSnappingType.HorizontalAxis | Point2DSnappingType.Line));
+      var info = axisLine.Snap(diagonal, new PointF(52, 48), null);
+      Assert.True(info.SnappingType == Point2DSnappingType.Line && info.TargetPoint == P(50, 50));
+      Assert.Equal(Point2DSnappingType.Line, axisLine.Snap(diagonal, new PointF(52, 48)).SnappingType);
+
+      // An axis aligned with the snapped point keeps that point.
+      info = new Point2DSnapper(null, new SnappingOptions(Point2DSnappingType.Point | Point2DSnappingType.HorizontalAxis)).Snap(new[] { P(10, 10), P(40, 40) }, new PointF(12, 9));
+      Assert.True(info.SnappingType == (Point2DSnappingType.StartPoint | Point2DSnappingType.HorizontalAxis) && info.TargetPoint == P(10, 10));
+
+      // The drawn slice snaps to where it crosses another, not to the cursor's projection.
+      var vertical = new List<Slice2D> { new Slice2D(P(50, -50), P(50, 50)) };
+      info = new Point2DSnapper(null, new SnappingOptions(Point2DSnappingType.Line)).Snap(vertical, new Slice2D(P(0, 0), P(60, 0)), new PointF(52, 3));
+      Assert.True(info.SnappingType == Point2DSnappingType.Line && info.TargetPoint == P(50, 0));
     }
 
     [Fact]
@@ -281,6 +315,16 @@ namespace Evrelio.Geometry2D.Tests
         v.ZoomFactor = 0.2;
         Mouse(v, "OnMouseWheel", MouseButtons.None, 200, 100, 120);
         Assert.Equal(0.25, v.ZoomFactor, 9);
+      }
+    }
+
+    [Fact]
+    public void Viewer_CenterBoundsCentresInClientArea()
+    {
+      using (var v = new Viewer2D { Bounds = new Rectangle(0, 40, 200, 100) })
+      {
+        typeof(Viewer2D).GetMethod("CenterBounds", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(v, new object[] { new Rectangle2D(0, 0, 10, 10), 0.1, 100.0, 30, 10 });
+        Assert.Equal(new PointF(100, 50), v.ToViewPort(P(5, 5)));
       }
     }
   }
