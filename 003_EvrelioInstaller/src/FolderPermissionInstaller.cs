@@ -37,9 +37,10 @@ namespace Evrelio.Installer
 		public override void Commit(IDictionary savedState)
 		{
 			base.Commit(savedState);
-			// Grant "Full Control" on each listed folder to the "Authenticated Users" group.
+			// Grant "Modify" on each listed folder itself to the "Authenticated Users" group: they may add files
+			// there, but neither delete nor replace the files already in it, nor change its permissions or owner.
 			var authenticatedUsers = new SecurityIdentifier(WellKnownSidType.AuthenticatedUserSid, null);
-			FileSystemAccessRule userRule = new FileSystemAccessRule(authenticatedUsers, FileSystemRights.FullControl, AccessControlType.Allow);
+			FileSystemAccessRule userRule = new FileSystemAccessRule(authenticatedUsers, FileSystemRights.Modify, AccessControlType.Allow);
 			string folderList = Context.Parameters["folders"] ?? ""; 
 
 			foreach (string folder in folderList.Split(new char[]{';'}, StringSplitOptions.RemoveEmptyEntries))

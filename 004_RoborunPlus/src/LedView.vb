@@ -168,6 +168,8 @@ Public Class LedView
             End If
 
         Next
+        brush.Dispose()
+        format.Dispose()
     End Sub
 
     ''' <summary>

@@ -430,12 +430,12 @@ Partial Public Class Roborun
          Return
       End If
 
-      ' Uses five characters starting at the first "v" in the label, e.g. "v2.1a", and the power
-      ' board type when there is none.
+      ' Uses up to five characters starting at the first "v" in the label, e.g. "v2.1a", and the
+      ' power board type when there is none.
       Dim firmwareID = PowerBoardType
       Dim index As Integer = lblFID.Text.IndexOf("v")
       If index >= 0 Then
-         firmwareID = lblFID.Text.Substring(index, 5)
+         firmwareID = lblFID.Text.Substring(index, Math.Min(5, lblFID.Text.Length - index))
       End If
       ' A fresh list replaces the old one, so constants from a previous board do not remain. The
       ' three replies fill it through HandleConstantsCommands.
@@ -533,6 +533,7 @@ Partial Public Class Roborun
       Else
          dlgKey = Nothing
       End If
+      dlg.Dispose()
    End Sub
 
    Private Function GetDeviceLockKey() As Integer?
@@ -597,6 +598,7 @@ Partial Public Class Roborun
             End If
             device.SendCommand("%lk " & lockKey)
          End If
+         dlg.Dispose()
       End If
    End Sub
 

@@ -43,8 +43,11 @@ Partial Public Class Roborun
                 profile.PowerBoardTree = TreeHelper.GetDataTree(treePowerBoard)
                 Dim ser As New XmlSerializer(profile.GetType)
                 Dim OutFile As New System.IO.StreamWriter(dlgSaveProfile.FileName)
-                ser.Serialize(OutFile, profile)
-                OutFile.Close()
+                Try
+                    ser.Serialize(OutFile, profile)
+                Finally
+                    OutFile.Close()
+                End Try
             Catch ex As Exception
                 MsgBox("Unable to save profile." + vbCrLf + ex.Message)
             End Try
@@ -64,8 +67,11 @@ Partial Public Class Roborun
                 xmlSettings.DtdProcessing = DtdProcessing.Prohibit
                 xmlSettings.XmlResolver = Nothing
                 Dim xmlFile As XmlReader = XmlReader.Create(file, xmlSettings)
-                profile = DirectCast(reader.Deserialize(xmlFile), DeviceProfile)
-                file.Close()
+                Try
+                    profile = DirectCast(reader.Deserialize(xmlFile), DeviceProfile)
+                Finally
+                    file.Close()
+                End Try
 
                 ' The trees are loaded before the aliases are rebuilt, so the aliases come from
                 ' the loaded values.
@@ -210,6 +216,12 @@ Partial Public Class Roborun
     Private Sub btnUpdateControllerLogic_Click(sender As System.Object, e As System.EventArgs) Handles btnUpdateControllerLogic.Click
         Dim res = MsgBox("Make sure that the sensor is powered solely via the Power Control connection", MsgBoxStyle.OkCancel)
         If res = MsgBoxResult.Cancel Then Exit Sub
+
+        If device.CurrentPort Is Nothing Then
+            btnUpdateControllerLogic.Enabled = False
+            MsgBox("Device not connected.")
+            Exit Sub
+        End If
 
         Dim frm As New frmUpdateLogic
         frm.RoborunForm = Me

@@ -43,10 +43,12 @@ Partial Public Class Roborun
     Private Function ShowControllerFound(ByVal message As String, ByVal buttons As MessageBoxButtons) As DialogResult
         HideControllerFound()
         If buttons = MessageBoxButtons.OK Then
+            dlgControllerNotRecognized.Dispose()
             dlgControllerNotRecognized = New OkForm
             dlgControllerNotRecognized.Caption = message
             Return dlgControllerNotRecognized.ShowDialog(Me)
         Else
+            dlgLoadConfiguration.Dispose()
             dlgLoadConfiguration = New YesNoForm
             dlgLoadConfiguration.Caption = message
             Return dlgLoadConfiguration.ShowDialog(Me)
@@ -69,6 +71,7 @@ Partial Public Class Roborun
     Private dlgControllerLost As New OkForm
     Private Function ShowControllerLost(ByVal message As String) As DialogResult
         HideControllerLost()
+        dlgControllerLost.Dispose()
         dlgControllerLost = New OkForm
         dlgControllerLost.Caption = message
         Return dlgControllerLost.ShowDialog(Me)

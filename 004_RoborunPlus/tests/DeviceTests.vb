@@ -48,6 +48,42 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
+    Public Sub ReconnectAfterDisconnectingWithAProbePendingKeepsTheDevice()
+        OnUiThread(Sub()
+                       Dim answer = True
+                       Dim emu As New RoborunEmulator()
+                       AddHandler emu.DeviceCheck, Sub(s, e)
+                                                       If answer Then emu.Write(RenriRel.DeviceEmulator.DeviceHelper.DiscoveryResponse)
+                                                   End Sub
+                       emu.Connect(PeerPort)
+                       Assert.True(Pump(Function() emu.IsConnected, 5000), "emulator did not open " & PeerPort)
+                       Dim device As New RoboRunDevice()
+                       Dim plugged As String = Nothing, unplugged As String = Nothing
+                       AddHandler device.DevicePlugged, Sub(s, e) plugged = e.PortName
+                       AddHandler device.DeviceUnPlugged, Sub(s, e) unplugged = e.PortName
+                       Try
+                           device.Connect()
+                           Assert.True(Pump(Function() plugged IsNot Nothing, 10000), "device not found")
+                           ' A probe goes unanswered, and the user goes offline before it times out.
+                           answer = False
+                           Pump(Function() False, 600)
+                           device.Disconnect()
+                           Pump(Function() False, 2000)
+                           answer = True
+                           plugged = Nothing
+                           device.Connect()
+                           Assert.True(Pump(Function() plugged IsNot Nothing, 10000), "device not found again")
+                           unplugged = Nothing
+                           Assert.False(Pump(Function() unplugged IsNot Nothing, 2500), "the old probe's timeout closed the new connection")
+                       Finally
+                           device.SetPort(ProgramPort)
+                           device.Disconnect()
+                           emu.Disconnect()
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ConsoleTextReachesThePeerAndRepliesBecomeCommandsInOrder()
         OnUiThread(Sub()
                        Dim emu = StartEmulator()

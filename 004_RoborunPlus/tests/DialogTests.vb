@@ -75,6 +75,35 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub ControllerLogicUpdateWithNoSensorSaysSo()
+        OnUiThread(
+            Sub()
+                ' OK on each message box: the power-supply warning, then the one that follows.
+                Dim boxes = 0
+                Dim closer As New Timer With {.Interval = 200}
+                AddHandler closer.Tick, Sub()
+                                            For Each f As Form In Application.OpenForms
+                                                If f.GetType().Name = "MessageBoxForm" Then
+                                                    boxes += 1
+                                                    FindButton(f, "OK").PerformClick()
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End Sub
+                Dim form As New Roborun()
+                closer.Start()
+                Try
+                    GetType(Roborun).GetMethod("btnUpdateControllerLogic_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form, {form, EventArgs.Empty})
+                    Assert.Equal(2, boxes)
+                    Assert.False(form.btnUpdateControllerLogic.Enabled)
+                Finally
+                    closer.Stop()
+                    form.Dispose()
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LockKeyFormsGiveTheKeyAndRememberChoice()
         OnUiThread(
             Sub()

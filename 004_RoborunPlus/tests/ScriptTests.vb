@@ -134,6 +134,24 @@ Public Class ScriptTests
     End Sub
 
     <Fact>
+    Public Sub ScriptTabAsksForTheConstantsWithAShortFirmwareLabel()
+        OnUiThread(Sub()
+                       Dim form = sensorFixture.Form
+                       Dim board = GetType(Roborun).GetField("ControlBoardType", Flags)
+                       board.SetValue(form, "FLW100")
+                       form.lblFID.Text = "Firmware: Roboteq v2"
+                       Try
+                           form.tabMain.SelectedTab = form.TabConfig
+                           form.tabMain.SelectedTab = form.tpSyntax
+                           Pump(Function() False, 300)
+                       Finally
+                           board.SetValue(form, Nothing)
+                       End Try
+                   End Sub)
+        Assert.Contains("|~", sensorFixture.Received)
+    End Sub
+
+    <Fact>
     Public Sub ConstantsAnswersAreSavedWithAliasesAndReadBack()
         Dim saved As String = Nothing
         OnUiThread(

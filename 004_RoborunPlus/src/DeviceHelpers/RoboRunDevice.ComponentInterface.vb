@@ -572,6 +572,9 @@ Partial Public Class RoboRunDevice
       End If
     End If
     CloseCurrentPort()
+    ' A probe still pending belongs to the closed port; the next Connect starts without it.
+    Established = False
+    numTrials = 0
   End Sub
 
   Public Function Write(ByVal data As String)
