@@ -139,7 +139,7 @@ Public Class ScriptTests
                        Dim form = sensorFixture.Form
                        Dim board = GetType(Roborun).GetField("ControlBoardType", Flags)
                        board.SetValue(form, "FLW100")
-                       form.lblFID.Text = "Firmware: Roboteq v2"
+                       form.lblFID.Text = "Firmware: Evrelio v2"
                        Try
                            form.tabMain.SelectedTab = form.TabConfig
                            form.tabMain.SelectedTab = form.tpSyntax
