@@ -226,7 +226,6 @@ namespace RenriRel.DeviceEmulator
                             if (currentLine.EndsWith("\r"))
                             {
                                 currentLine = "";
-                                count = lines.Length - 1;
                             }
                             else
                                 currentLine = lines[lines.Length - 1];

@@ -13,10 +13,12 @@ Public Class DeviceTests
     Private Shared ReadOnly Settings As Global.RoborunPlus.My.MySettings = Global.RoborunPlus.My.MySettings.Default
 
 
-    Private Shared Function StartEmulator() As RoborunEmulator
+    Private Shared Function StartEmulator(Optional ByVal answers As Func(Of Boolean) = Nothing) As RoborunEmulator
         Dim emu As New RoborunEmulator()
-        ' Answers discovery as the emulator form does.
-        AddHandler emu.DeviceCheck, Sub(s, e) emu.Write(RenriRel.DeviceEmulator.DeviceHelper.DiscoveryResponse)
+        ' Answers discovery as the emulator form does, while answers gives True.
+        AddHandler emu.DeviceCheck, Sub(s, e)
+                                        If answers Is Nothing OrElse answers() Then emu.Write(RenriRel.DeviceEmulator.DeviceHelper.DiscoveryResponse)
+                                    End Sub
         emu.Connect(PeerPort)
         Assert.True(Pump(Function() emu.IsConnected, 5000), "emulator did not open " & PeerPort)
         Return emu
@@ -51,12 +53,7 @@ Public Class DeviceTests
     Public Sub ReconnectAfterDisconnectingWithAProbePendingKeepsTheDevice()
         OnUiThread(Sub()
                        Dim answer = True
-                       Dim emu As New RoborunEmulator()
-                       AddHandler emu.DeviceCheck, Sub(s, e)
-                                                       If answer Then emu.Write(RenriRel.DeviceEmulator.DeviceHelper.DiscoveryResponse)
-                                                   End Sub
-                       emu.Connect(PeerPort)
-                       Assert.True(Pump(Function() emu.IsConnected, 5000), "emulator did not open " & PeerPort)
+                       Dim emu = StartEmulator(Function() answer)
                        Dim device As New RoboRunDevice()
                        Dim plugged As String = Nothing, unplugged As String = Nothing
                        AddHandler device.DevicePlugged, Sub(s, e) plugged = e.PortName
