@@ -333,12 +333,11 @@ namespace RenriRel.DeviceEmulator
             // three fields give an empty string, which SendToDevice drops.
             if (e.Data.ToLower().StartsWith("s"))
             {
-                string dat = e.Data.Substring(1);
-                string[] p = dat.Split(new char[] { ':' }, StringSplitOptions.RemoveEmptyEntries);
-                string s = "";
-                for (int x = 1; x < p.Length - 1; x++)
-                { s += p[x] + ":"; }
-                SendToDevice(s);
+                string[] fields = e.Data.Substring(1).Split(new char[] { ':' }, StringSplitOptions.RemoveEmptyEntries);
+                string echo = "";
+                for (int i = 1; i < fields.Length - 1; i++)
+                { echo += fields[i] + ":"; }
+                SendToDevice(echo);
                 return;
             }
 
