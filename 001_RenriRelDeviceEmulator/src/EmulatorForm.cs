@@ -456,11 +456,11 @@ namespace RenriRel.DeviceEmulator
             {
                 Random rand = new Random(firstRand.Next());
                 string currData = dataSplit[i];
-                int spare = 0;
-                if (int.TryParse(currData, out spare))
+                int number = 0;
+                if (int.TryParse(currData, out number))
                 {
-                    spare = rand.Next(-10000, 10000);
-                    currData = spare.ToString();
+                    number = rand.Next(-10000, 10000);
+                    currData = number.ToString();
                 }
             
                 if (i != 0) ret += ":";
