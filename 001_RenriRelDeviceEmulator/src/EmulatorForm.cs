@@ -583,7 +583,7 @@ namespace RenriRel.DeviceEmulator
 
         private void timerChart_Tick(object sender, EventArgs e)
         {
-            x += 0.5f;
+            x += 0.5;
             // x advances 0.5 per tick and the chart timer keeps the default 100 ms interval, so
             // the sine repeats about every 12.6 ticks (≈1.26 s) and swings between -20 and 20.
             int y = (int)(20 * Math.Sin(x));
