@@ -649,22 +649,22 @@ namespace RenriRel.DeviceEmulator
                     // 130 and leaves 1300.
                     y += step;
                     step += 40;
-                    int x1 = y;
+                    int value = y;
                     if (command != "T") y = y * 10;
                     // Next(100) gives 0..99, so with missPercent=1 a reply is skipped only on 0 or
                     // 1, about 2 ticks in 100.
                     if (rand.Next(100) > missPercent)
                     {
                     response.Append(command + "=");
-                    response.Append(x1);
+                    response.Append(value);
                     response.Append(":");
-                    response.Append(x1);
+                    response.Append(value);
                     response.Append(":");
-                    response.Append(x1);
+                    response.Append(value);
                     response.Append(":");
-                    response.Append(x1);
+                    response.Append(value);
                     response.Append(":");
-                    response.Append(x1);
+                    response.Append(value);
                     SendCommand(response.ToString(), false);
                     }
                 }
