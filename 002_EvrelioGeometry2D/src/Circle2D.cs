@@ -107,21 +107,21 @@ namespace Evrelio.Geometry2D
       Line2D line = new Line2D(this.center, p);
       Point2D[] intersections = this.GetIntersections(line);
 
-      double maxDistanceSquared = double.MaxValue;
+      double minDistanceSquared = double.MaxValue;
 
       // The line through the center and p meets the circle at two opposite points. The nearer one
-      // is kept, despite the variable's name. For example, centre (0,0), r=5, p=(6,8) gives
+      // is kept. For example, centre (0,0), r=5, p=(6,8) gives
       // candidates 5 and 15, and the method returns 5.
       foreach (Point2D intersection in intersections)
       {
         double distanceSquared = (intersection - p).GetLengthSquared();
-        if (distanceSquared < maxDistanceSquared)
+        if (distanceSquared < minDistanceSquared)
         {
-          maxDistanceSquared = distanceSquared;
+          minDistanceSquared = distanceSquared;
         }
       }
 
-      return Math.Sqrt(maxDistanceSquared);
+      return Math.Sqrt(minDistanceSquared);
     }
 
     /// <summary>
@@ -177,16 +177,16 @@ namespace Evrelio.Geometry2D
       // false.
       if (other is Circle2D)
       {
-        var other2 = (Circle2D)other;
-        return Approximation.IsApproxEqualTo(this.Center, other2.Center, precision)
-            && Approximation.IsApproxEqualTo(this.Radius, other2.Radius, precision);
+        var circle = (Circle2D)other;
+        return Approximation.IsApproxEqualTo(this.Center, circle.Center, precision)
+            && Approximation.IsApproxEqualTo(this.Radius, circle.Radius, precision);
       }
       
       if (other is Arc2D)
       {
-        var other2 = (Arc2D)other;
-        return Approximation.IsApproxEqualTo(this.Center, other2.Center, precision)
-            && Approximation.IsApproxEqualTo(this.Radius, other2.Radius, precision);
+        var arc = (Arc2D)other;
+        return Approximation.IsApproxEqualTo(this.Center, arc.Center, precision)
+            && Approximation.IsApproxEqualTo(this.Radius, arc.Radius, precision);
       }
 
       return false;
