@@ -16,8 +16,8 @@ namespace Evrelio.Geometry2D
             // Reached only when the segment is not vertical within precision, though a gap below
             // precision but above zero still gives a very steep slope. Line y = param1 * x +
             // param2.
-            double param1 = (double)(segment.End.Y - segment.Start.Y) / (double)(segment.End.X - segment.Start.X);
-            double param2 = (double)segment.Start.Y - param1 * segment.Start.X;
+            double param1 = (segment.End.Y - segment.Start.Y) / (segment.End.X - segment.Start.X);
+            double param2 = segment.Start.Y - param1 * segment.Start.X;
 
             return Approximation.IsApproxEqualTo(param1 * p.X + param2, p.Y, precision);
         }
