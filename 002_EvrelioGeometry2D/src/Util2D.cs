@@ -14,12 +14,12 @@ namespace Evrelio.Geometry2D
                 return true;
 
             // Reached only when the segment is not vertical within precision, though a gap below
-            // precision but above zero still gives a very steep slope. Line y = param1 * x +
-            // param2.
-            double param1 = (segment.End.Y - segment.Start.Y) / (segment.End.X - segment.Start.X);
-            double param2 = segment.Start.Y - param1 * segment.Start.X;
+            // precision but above zero still gives a very steep slope. Line y = slope * x +
+            // intercept.
+            double slope = (segment.End.Y - segment.Start.Y) / (segment.End.X - segment.Start.X);
+            double intercept = segment.Start.Y - slope * segment.Start.X;
 
-            return Approximation.IsApproxEqualTo(param1 * p.X + param2, p.Y, precision);
+            return Approximation.IsApproxEqualTo(slope * p.X + intercept, p.Y, precision);
         }
         public static bool CheckSameLine(this Segment2D l1, Segment2D l2, double precision)
         {
