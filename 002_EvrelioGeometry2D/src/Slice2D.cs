@@ -445,8 +445,7 @@ namespace Evrelio.Geometry2D
 		public virtual bool Contains(Point2D point, double precision)
 		{
 			IShape2D shape = GetShape();
-			bool b = shape.IsOnOutline(point, precision);
-			return b;
+			return shape.IsOnOutline(point, precision);
 		}
 
 		/// <summary>
@@ -588,9 +587,7 @@ namespace Evrelio.Geometry2D
 		/// </returns>
 		public bool IsParallel(Slice2D slice2D, int angleDegreePrecision = 3)
 		{
-			Slice2D slice2Dtemp = this;
-
-			Vector2D directionVectorCurrent = slice2Dtemp.End - slice2Dtemp.Start;
+			Vector2D directionVectorCurrent = this.End - this.Start;
 			Vector2D directionVectorOther = slice2D.End - slice2D.Start;
 
 			double dotProduct = directionVectorCurrent.Dot(directionVectorOther);
@@ -821,8 +818,7 @@ namespace Evrelio.Geometry2D
 		public virtual Slice2D CreateCopy()
 		{
 			// MemberwiseClone is a shallow copy, so the copy shares the same Tag object.
-			Slice2D copy = this.MemberwiseClone() as Slice2D;
-			return copy;
+			return this.MemberwiseClone() as Slice2D;
 		}
 
 		/// <summary>
@@ -1069,10 +1065,8 @@ namespace Evrelio.Geometry2D
 			// the same frame.
 			Rectangle2D oldBounds = list.GetBounds();
 
-			foreach(T _slice in list)
+			foreach(T slice in list)
 			{
-				T slice = _slice;
-
 				if(slice.IsSegment)
 				{
 					slice.Start = Rotate90CW(oldBounds, slice.Start);
