@@ -594,15 +594,15 @@ namespace Evrelio.Geometry2D
 
 			// Cos is clamped to [-1, 1] because rounding can push it just outside that range, and
 			// Math.Acos would then return NaN. A zero-length segment makes the divisor zero.
-			double CosAlfa = dotProduct / (directionVectorCurrent.GetLength() * directionVectorOther.GetLength());
-			if(CosAlfa < -1) CosAlfa = -1;
-			else if(CosAlfa > 1) CosAlfa = 1;
+			double cosAlpha = dotProduct / (directionVectorCurrent.GetLength() * directionVectorOther.GetLength());
+			if(cosAlpha < -1) cosAlpha = -1;
+			else if(cosAlpha > 1) cosAlpha = 1;
 
-			double getAngleDegree = (MathUtil.ToDegrees(Math.Acos(CosAlfa)));
+			double angleDegree = (MathUtil.ToDegrees(Math.Acos(cosAlpha)));
 
 			// Angles near 0° and near 180° both count as parallel, so the direction of the
 			// segments does not matter. With the default of 3, 2° and 178° both pass.
-			if(getAngleDegree <= angleDegreePrecision || getAngleDegree >= 180 - angleDegreePrecision)
+			if(angleDegree <= angleDegreePrecision || angleDegree >= 180 - angleDegreePrecision)
 			{
 				return true;
 			}
@@ -751,7 +751,7 @@ namespace Evrelio.Geometry2D
 				controlPoints.Insert(0, this.Start);
 				controlPoints.Add(this.End);
 
-				List<Slice2D> eslices = new List<Slice2D>();
+				List<Slice2D> slices = new List<Slice2D>();
 				for(int i = 1; i < controlPoints.Count; i++)
 				{
 					// Copies keep the subclass type and the Tag. The same holds for the arc pieces
@@ -761,10 +761,10 @@ namespace Evrelio.Geometry2D
 					slice.End = controlPoints[i];
 
 					//if segment length is zero, don't add it
-					if(!slice.Start.Equals(slice.End)) eslices.Add(slice);
+					if(!slice.Start.Equals(slice.End)) slices.Add(slice);
 				}
 
-				return eslices;
+				return slices;
 			}
 			#endregion
 
@@ -1126,7 +1126,7 @@ namespace Evrelio.Geometry2D
 			// The dictionary is keyed by reference, because Slice2D does not override Equals or
 			// GetHashCode. Each copied slice therefore gets its own bucket of cut points, even
 			// when two slices have equal coordinates.
-			Dictionary<Slice2D, List<Point2D>> all = list.ToDictionary(o => (Slice2D)o, m => new List<Point2D>());
+			Dictionary<Slice2D, List<Point2D>> cutPoints = list.ToDictionary(o => (Slice2D)o, m => new List<Point2D>());
 
 			// Each pair is tested once (j > i), and every intersection point is recorded on both
 			// slices of the pair. With n slices this is n(n-1)/2 intersection tests.
@@ -1140,8 +1140,8 @@ namespace Evrelio.Geometry2D
 					List<Point2D> intersections = sliceI.Intersects(sliceJ, precision);
 					if(intersections.Count == 0) continue;
 
-					all[sliceI].AddRange(intersections);
-					all[sliceJ].AddRange(intersections);
+					cutPoints[sliceI].AddRange(intersections);
+					cutPoints[sliceJ].AddRange(intersections);
 				}
 			}
 
@@ -1151,7 +1151,7 @@ namespace Evrelio.Geometry2D
 			for(int i = list.Count - 1; i >= 0; i--)
 			{
 				T slice = list[i];
-				List<Point2D> points = all[slice];
+				List<Point2D> points = cutPoints[slice];
 				if(points.Count == 0) continue;
 
 				List<Slice2D> newSlices = slice.Split(points);
@@ -1244,12 +1244,12 @@ namespace Evrelio.Geometry2D
 					// precision. A short segment lying on a longer one is therefore kept.
 					if(slices[j].Contains(slices[i], precision) && slices[i].Contains(slices[j], precision))
 					{
-						int conditionA = slices[i].GetRemovalPriority();
-						int conditionB = slices[j].GetRemovalPriority();
+						int priorityA = slices[i].GetRemovalPriority();
+						int priorityB = slices[j].GetRemovalPriority();
 
 						// When j has the higher priority, j is removed and the scan goes on with
 						// the same i. On a tie or a lower priority, i is removed instead.
-						if(conditionB > conditionA)
+						if(priorityB > priorityA)
 						{
 							//B is additional slice (e.g. probing or text adorner)
 							slices.RemoveAt(j);
