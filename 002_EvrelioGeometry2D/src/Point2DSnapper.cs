@@ -33,11 +33,11 @@ namespace Evrelio.Geometry2D
         {
             // Keeps the closest candidate so far: a target replaces the current one only when
             // strictly nearer, so on a tie the first candidate seen wins.
-            var dst = (target - pt).GetLength();
-            if (dst >= minDistance)
+            var distance = (target - pt).GetLength();
+            if (distance >= minDistance)
                 return;
 
-            minDistance = dst;
+            minDistance = distance;
             nearestSnapping.SnappingType = snappingType;
             nearestSnapping.TargetPoint = target;
         }
@@ -150,8 +150,8 @@ namespace Evrelio.Geometry2D
 
                         var segment = new Segment2D(slice.Start, slice.End);
 
-                        var isTrue = false;
-                        var isTrue2 = false;
+                        var isArc = false;
+                        var isCircle = false;
                         if (slice.GetShape() is Arc2D)
                         {
                             var arc = (Arc2D)slice.GetShape();
@@ -164,7 +164,7 @@ namespace Evrelio.Geometry2D
                                 continue;
                             }
                             projection = arc.GetPointAtAngle(angle);
-                            isTrue = true;
+                            isArc = true;
                         }
                         if (slice.GetShape() is Circle2D)
                         {
@@ -173,11 +173,11 @@ namespace Evrelio.Geometry2D
                             // ray; the PI sweep only serves to build a valid arc.
                             var arc = new Arc2D(slice.Center, slice.CircleRadius, angle, angle + Math.PI);
                             projection = arc.GetStartPoint();
-                            isTrue2 = true;
+                            isCircle = true;
                         }
                         // Straight slices count only when the projection falls inside the segment,
                         // not on the infinite line beyond it.
-                        if (segment.Contains(projection) || isTrue || isTrue2)
+                        if (segment.Contains(projection) || isArc || isCircle)
                         {
                             UpdateSnapping(pt, projection, Point2DSnappingType.Line, snappingInfo, ref minDistance);
                         }
@@ -218,7 +218,7 @@ namespace Evrelio.Geometry2D
             if (Options.SnapToIntersections)
             {
 
-                var interception = new List<Point2D>();
+                var intersections = new List<Point2D>();
                 // Every ordered pair is tested, so each intersection is gathered twice (i,j and
                 // j,i); duplicates do not affect the first-match lookup.
                 for (var i = 0; i < slices.ToList().Count(); i++)
@@ -231,16 +231,16 @@ namespace Evrelio.Geometry2D
                         }
                         else if (slices.ElementAt(i).Intersects(slices.ElementAt(j)).Count != 0)
                         {
-                            interception.AddRange(slices.ElementAt(i).Intersects(slices.ElementAt(j)));
+                            intersections.AddRange(slices.ElementAt(i).Intersects(slices.ElementAt(j)));
                         }
                     }
                 }
                 // Intersection proximity uses the screen-based PointSnappingDistance turned into
                 // world units.
-                if (interception.Any(o => Approximation.IsApproxEqualTo(o, pt, Options.PointSnappingDistance / Transformer.ZoomToViewPort(1))))
+                if (intersections.Any(o => Approximation.IsApproxEqualTo(o, pt, Options.PointSnappingDistance / Transformer.ZoomToViewPort(1))))
                 {
                     snappingInfo.SnappingType = Point2DSnappingType.Intersections;
-                    snappingInfo.TargetPoint = interception.FirstOrDefault(o => Approximation.IsApproxEqualTo(o, pt, Options.PointSnappingDistance / Transformer.ZoomToViewPort(1)));
+                    snappingInfo.TargetPoint = intersections.FirstOrDefault(o => Approximation.IsApproxEqualTo(o, pt, Options.PointSnappingDistance / Transformer.ZoomToViewPort(1)));
 
                     return snappingInfo;
                 }
@@ -324,14 +324,14 @@ namespace Evrelio.Geometry2D
                 // can intersect with that same slice.
                 if (Options.SnapToLine)
                 {
-                    var result = default(Slice2D);
+                    var nearestSlice = default(Slice2D);
                     foreach (var slice in slices)
                     {
                         var projection = Util2D.GetProjection(slice.Start, slice.End, pt);
                         var segment = new Segment2D(slice.Start, slice.End);
 
-                        var isTrue = false;
-                        var isTrue2 = false;
+                        var isArc = false;
+                        var isCircle = false;
                         if (slice.GetShape() is Arc2D)
                         {
                             double angle = (pt - ((Arc2D)slice.GetShape()).Center).GetAngle();
@@ -340,16 +340,16 @@ namespace Evrelio.Geometry2D
                                 continue;
                             }
                             projection = ((Arc2D)slice.GetShape()).GetPointAtAngle(angle);
-                            isTrue = true;
+                            isArc = true;
                         }
                         if (slice.GetShape() is Circle2D)
                         {
                             double angle = (pt - slice.Center).GetAngle();
                             var arc = new Arc2D(slice.Center, slice.CircleRadius, angle, angle + Math.PI);
                             projection = arc.GetStartPoint();
-                            isTrue2 = true;
+                            isCircle = true;
                         }
-                        if (segment.Contains(projection) || isTrue || isTrue2)
+                        if (segment.Contains(projection) || isArc || isCircle)
                         {
                             var distance = (projection - pt).GetLength();
                             if (distance < minDistance)
@@ -357,7 +357,7 @@ namespace Evrelio.Geometry2D
                                 minDistance = distance;
                                 snappingInfo.SnappingType = Point2DSnappingType.Line;
                                 snappingInfo.TargetPoint = projection;
-                                result = slice;
+                                nearestSlice = slice;
                             }
                         }
                     }
@@ -370,7 +370,7 @@ namespace Evrelio.Geometry2D
 
                             // The chosen slice is treated as an infinite line, so alignment points
                             // may fall beyond its ends.
-                            var pa = new Line2D(result.Start, result.End);
+                            var nearestLine = new Line2D(nearestSlice.Start, nearestSlice.End);
                             //To draw horizontal and vertical lines
                             if (Options.SnapToVertical && Options.SnapToHorizontal)
                             {
@@ -378,13 +378,13 @@ namespace Evrelio.Geometry2D
                                 // startPoint; the 10-unit offset only fixes a direction.
                                 var yAxis = new Line2D(startPoint.Value, new Point2D(startPoint.Value.X, startPoint.Value.Y + 10));
                                 var xAxis = new Line2D(startPoint.Value, new Point2D(startPoint.Value.X + 10, startPoint.Value.Y));
-                                var intersect = default(Point2D);
-                                var inter = default(Point2D);
+                                var yAxisIntersection = default(Point2D);
+                                var xAxisIntersection = default(Point2D);
                                 var doesIntersectOne = false;
                                 var doesIntersectTwo = false;
-                                if (yAxis.Intersects(pa, out intersect, out doesIntersectOne))
+                                if (yAxis.Intersects(nearestLine, out yAxisIntersection, out doesIntersectOne))
                                 {
-                                    var point = intersect;
+                                    var point = yAxisIntersection;
                                     // Strict < here, unlike the <= used for the other point tests,
                                     // so a point exactly at the tolerance is not accepted.
                                     if (Transformer.ZoomToViewPort((point - pt).GetLength()) < Options.PointSnappingDistance)
@@ -394,9 +394,9 @@ namespace Evrelio.Geometry2D
                                         return snappingInfo;
                                     }
                                 }
-                                if (xAxis.Intersects(pa, out inter, out doesIntersectTwo))
+                                if (xAxis.Intersects(nearestLine, out xAxisIntersection, out doesIntersectTwo))
                                 {
-                                    var point = inter;
+                                    var point = xAxisIntersection;
                                     if (Transformer.ZoomToViewPort((point - pt).GetLength()) < Options.PointSnappingDistance)
                                     {
                                         snappingInfo.SnappingType = snappingInfo.SnappingType | Point2DSnappingType.Horizontal;
@@ -411,7 +411,7 @@ namespace Evrelio.Geometry2D
                             {
                                 // Foot of the perpendicular from startPoint onto the chosen line,
                                 // so the drawn segment would meet it at a right angle.
-                                var point = Util2D.GetProjection(pa.Start, pa.End, startPoint.Value);
+                                var point = Util2D.GetProjection(nearestLine.Start, nearestLine.End, startPoint.Value);
                                 if (Transformer.ZoomToViewPort((point - pt).GetLength()) < Options.PointSnappingDistance)
                                 {
                                     snappingInfo.SnappingType = snappingInfo.SnappingType | Point2DSnappingType.Horizontal;
@@ -477,18 +477,18 @@ namespace Evrelio.Geometry2D
                 {
                     if (Options.SnapToHorizontal && Options.SnapToVertical)
                     {
-                        var sx = Math.Abs(startPoint.Value.Y - pt.Y);
-                        var sy = Math.Abs(startPoint.Value.X - pt.X);
+                        var yOffset = Math.Abs(startPoint.Value.Y - pt.Y);
+                        var xOffset = Math.Abs(startPoint.Value.X - pt.X);
                         var type = Point2DSnappingType.Horizontal;
                         var intersection = new Point2D(pt.X, startPoint.Value.Y);
                         // Picks the axis the cursor is closer to: a small X offset means a
                         // vertical line through startPoint, a small Y offset a horizontal one.
-                        if (sy < sx)
+                        if (xOffset < yOffset)
                         {
                             intersection = new Point2D(startPoint.Value.X, pt.Y);
                             type = Point2DSnappingType.Vertical;
                         }
-                        if (Transformer.ZoomToViewPort(Math.Min(sy, sx)) < Options.PointSnappingDistance)
+                        if (Transformer.ZoomToViewPort(Math.Min(xOffset, yOffset)) < Options.PointSnappingDistance)
                         {
                             snappingInfo.SnappingType = type;
                             snappingInfo.TargetPoint = intersection;
@@ -497,12 +497,12 @@ namespace Evrelio.Geometry2D
                     }
                     else if (Options.SnapToHorizontal)
                     {
-                        var sx = Math.Abs(startPoint.Value.Y - pt.Y);
+                        var yOffset = Math.Abs(startPoint.Value.Y - pt.Y);
                         var type = Point2DSnappingType.Horizontal;
                         var intersection = new Point2D(pt.X, startPoint.Value.Y);
                         // As in the combined case, the world distance is turned into screen units
                         // before it is compared with the screen tolerance.
-                        if (Transformer.ZoomToViewPort(sx) < Options.PointSnappingDistance)
+                        if (Transformer.ZoomToViewPort(yOffset) < Options.PointSnappingDistance)
                         {
                             snappingInfo.SnappingType = type;
                             snappingInfo.TargetPoint = intersection;
@@ -511,10 +511,10 @@ namespace Evrelio.Geometry2D
                     }
                     else if (Options.SnapToVertical)
                     {
-                        var sx = Math.Abs(startPoint.Value.X - pt.X);
+                        var xOffset = Math.Abs(startPoint.Value.X - pt.X);
                         var intersection = new Point2D(startPoint.Value.X, pt.Y);
                         var type = Point2DSnappingType.Vertical;
-                        if (Transformer.ZoomToViewPort(sx) < Options.PointSnappingDistance)
+                        if (Transformer.ZoomToViewPort(xOffset) < Options.PointSnappingDistance)
                         {
                             snappingInfo.SnappingType = type;
                             snappingInfo.TargetPoint = intersection;
@@ -619,17 +619,17 @@ namespace Evrelio.Geometry2D
                     // Angles are normalised to 0..360 degrees; equal directions from the
                     // projection to both ends mean the point lies outside the segment, so it is
                     // skipped.
-                    double x = MathUtil.ToDegrees((aSlice.Start - projection).GetAngle());
-                    double y = MathUtil.ToDegrees((aSlice.End - projection).GetAngle());
-                    if (x < 0)
+                    double startAngle = MathUtil.ToDegrees((aSlice.Start - projection).GetAngle());
+                    double endAngle = MathUtil.ToDegrees((aSlice.End - projection).GetAngle());
+                    if (startAngle < 0)
                     {
-                        x = x + 360;
+                        startAngle = startAngle + 360;
                     }
-                    if (y < 0)
+                    if (endAngle < 0)
                     {
-                        y = y + 360;
+                        endAngle = endAngle + 360;
                     }
-                    if (Approximation.IsApproxEqualTo(x, y))
+                    if (Approximation.IsApproxEqualTo(startAngle, endAngle))
                     {
                         continue;
                     }
