@@ -440,22 +440,22 @@ namespace Evrelio.Geometry2D
     protected float WriteMessage(Graphics g, float x, float y, FontStyle style, Color color, string message)
     {
       // Get the messages font
-      var f = new Font(Font, style);
-      var s = g.MeasureString(message, f);
+      var font = new Font(Font, style);
+      var size = g.MeasureString(message, font);
 
-      var w = new SolidBrush(color);
-      g.DrawString(message, f, w, x, y);
-      f.Dispose();
-      w.Dispose();
+      var brush = new SolidBrush(color);
+      g.DrawString(message, font, brush, x, y);
+      font.Dispose();
+      brush.Dispose();
 
-      return y + s.Height;
+      return y + size.Height;
     }
 
     protected virtual void DrawZoom(Graphics g)
     {
       var zoom = string.Format("{0}%", ZoomFactor * 100);
       var size = g.MeasureString(zoom, Font);
-      g.DrawString(zoom.ToString(), Font, Brushes.Black, ClientRectangle.Right - size.Width, ClientRectangle.Bottom - size.Height);
+      g.DrawString(zoom, Font, Brushes.Black, ClientRectangle.Right - size.Width, ClientRectangle.Bottom - size.Height);
     }
 
     protected virtual void Draw(Graphics g)
