@@ -41,7 +41,6 @@ namespace Evrelio.Geometry2D
             GridSize = 1;
 
             if (snapType.HasFlag(Point2DSnappingType.StartPoint)) SnapToStartPoint = true;
-            if (snapType.HasFlag(Point2DSnappingType.StartPoint)) SnapToStartPoint = true;
             if (snapType.HasFlag(Point2DSnappingType.EndPoint)) SnapToEndPoint = true;
             if (snapType.HasFlag(Point2DSnappingType.MiddlePoint)) SnapToMiddlePoint = true;
             if (snapType.HasFlag(Point2DSnappingType.VerticalAxis)) SnapToVerticalAxis = true;
