@@ -70,40 +70,40 @@ namespace Evrelio.Geometry2D
         }
         public static List<Point2D> GetSegmentIntersection(Segment2D l1, Segment2D l2, double precision)
         {
-            var p = new List<Point2D>();
+            var points = new List<Point2D>();
             // Bounding-box rejection: if the extents do not overlap within precision in X or Y,
             // there is no intersection and the list stays empty.
             if (Approximation.IsApproxGreaterThan(Math.Min(l1.Start.X, l1.End.X),
                 Math.Max(l2.Start.X, l2.End.X), precision))
-                return p;
+                return points;
             else if (Approximation.IsApproxLessThan(Math.Max(l1.Start.X, l1.End.X),
                  Math.Min(l2.Start.X, l2.End.X), precision))
-                return p;
+                return points;
             else if (Approximation.IsApproxGreaterThan(Math.Min(l1.Start.Y, l1.End.Y),
                 Math.Max(l2.Start.Y, l2.End.Y), precision))
-                return p;
+                return points;
             else if (Approximation.IsApproxLessThan(Math.Max(l1.Start.Y, l1.End.Y),
                 Math.Min(l2.Start.Y, l2.End.Y), precision))
-                return p;
+                return points;
             else if (CheckSameLine(l1, l2, precision))
             {
                 // Collinear overlap: collect each endpoint lying on the other segment. If both
                 // ends of l2 lie on l1, l2 is the whole overlap, so l1's ends are not checked.
                 if (l1.Contains(l2.Start, precision))
-                    p.Add(l2.Start);
+                    points.Add(l2.Start);
                 if (l1.Contains(l2.End, precision))
-                    p.Add(l2.End);
+                    points.Add(l2.End);
 
-                if (p.Count == 2)
-                    return p;
+                if (points.Count == 2)
+                    return points;
 
                 if (l2.Contains(l1.Start, precision))
-                    p.Add(l1.Start);
+                    points.Add(l1.Start);
                 if (l2.Contains(l1.End, precision))
-                    p.Add(l1.End);
+                    points.Add(l1.End);
                 // Shared endpoints can be added twice; Distinct leaves one or two points, the ends
                 // of the overlap.
-                return p.Distinct().ToList();
+                return points.Distinct().ToList();
             }
             var point = new Point2D();
             // calculate intersection
@@ -127,10 +127,10 @@ namespace Evrelio.Geometry2D
                 // Intersects works on infinite lines; a crossing outside either segment is
                 // dropped.
                 if(!l1.Contains(point, precision) || !l2.Contains(point, precision))
-                    return p;
-                p.Add(point);
+                    return points;
+                points.Add(point);
             }
-            return p;
+            return points;
 
         }
 
