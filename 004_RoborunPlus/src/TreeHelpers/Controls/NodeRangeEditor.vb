@@ -16,7 +16,7 @@ Namespace TreeHelpers.Controls
         Private ReadOnly node As Lists.TreeNode
         Private ReadOnly inputIndex As Integer
         Private ReadOnly editorType As RangeEditorType
-        Private ReadOnly capture As New CheckBox With {.Text = "Capture", .Appearance = Appearance.Button, .AutoSize = True}
+        Private ReadOnly chkCapture As New CheckBox With {.Text = "Capture", .Appearance = Appearance.Button, .AutoSize = True}
         Private ReadOnly timer As New Timer With {.Interval = 200}
         Private low As Integer?
         Private high As Integer?
@@ -27,8 +27,8 @@ Namespace TreeHelpers.Controls
             Margin = New Padding(0)
             Integer.TryParse(config.Values.Split("/"c)(0), inputIndex)
             editorType = If(config.Lookup.ToUpper().StartsWith("PIN"), RangeEditorType.PulseInput, RangeEditorType.AnalogInput)
-            Controls.Add(capture)
-            AddHandler capture.CheckedChanged, AddressOf capture_CheckedChanged
+            Controls.Add(chkCapture)
+            AddHandler chkCapture.CheckedChanged, AddressOf chkCapture_CheckedChanged
             AddHandler timer.Tick, AddressOf timer_Tick
         End Sub
 
@@ -38,11 +38,11 @@ Namespace TreeHelpers.Controls
             End Get
         End Property
 
-        Private Sub capture_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
-            If capture.Checked Then
+        Private Sub chkCapture_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+            If chkCapture.Checked Then
                 Dim s As IRangeEditorSupport = Support
                 If s Is Nothing OrElse Not s.IsValidTree() OrElse s.IsOffline() OrElse s.IsScriptUpdating() Then
-                    capture.Checked = False
+                    chkCapture.Checked = False
                     Return
                 End If
                 low = Nothing
