@@ -477,7 +477,7 @@ Partial Public Class RoboRunDevice
     Return True
   End Function
 
-  Private Function CheckPort(ByVal portName As String) As String
+  Private Function CheckPort(ByVal portName As String) As Boolean
     Dim currentSerialPort As SerialPort
 
     Try
