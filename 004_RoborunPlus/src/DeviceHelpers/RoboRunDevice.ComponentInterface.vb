@@ -256,9 +256,9 @@ Partial Public Class RoboRunDevice
       If Not StoredCommands.ContainsKey(commandText) Then Return ""
       Dim CommandList As LinkedList(Of String) = StoredCommands(commandText)
       If CommandList.Count = 0 Then Return ""
-      Dim S As String = CommandList.Last.Value
+      Dim lastArguments As String = CommandList.Last.Value
       CommandList.Clear()
-      Return S
+      Return lastArguments
     End SyncLock
   End Function
 
@@ -421,28 +421,28 @@ Partial Public Class RoboRunDevice
 
   Private Sub CheckForCommand()
     Dim localCommandBuffer As String = CommandBuffer
-    Dim Lists As String() = localCommandBuffer.Split({CommandDelimiter}, StringSplitOptions.RemoveEmptyEntries)
-    Dim buffEnd = Lists.Length
+    Dim pieces As String() = localCommandBuffer.Split({CommandDelimiter}, StringSplitOptions.RemoveEmptyEntries)
+    Dim buffEnd = pieces.Length
     ' When the buffer does not end with the delimiter, the last piece is incomplete. It is kept
     ' for the next read. Example: "A=1\rB=2\rC=" reports A and B and keeps "C=".
     If localCommandBuffer.LastIndexOf(CommandDelimiter) < localCommandBuffer.Length - CommandDelimiter.Length Then
       buffEnd -= 1
     End If
     For i As Integer = 0 To buffEnd - 1
-      Dim c As String = Lists(i)
+      Dim c As String = pieces(i)
       Dim commandText As String = c
       Dim commandArgument As String = ""
       ' Text before the first "=" is the command and the rest is its argument. A line without "="
       ' becomes a command with an empty argument.
-      Dim index = Lists(i).IndexOf("=")
+      Dim index = pieces(i).IndexOf("=")
       If index >= 0 Then
         commandText = c.Substring(0, index)
         commandArgument = c.Substring(index + 1)
       End If
       worker.ReportProgress(DeviceEvents.DeviceCommand, New DeviceCommandEventArgs(c, commandText, commandArgument))
     Next
-    If buffEnd < Lists.Length Then
-      CommandBuffer = Lists(Lists.Length - 1)
+    If buffEnd < pieces.Length Then
+      CommandBuffer = pieces(pieces.Length - 1)
     Else
       CommandBuffer = ""
     End If
