@@ -1,5 +1,5 @@
 // Stand-in for the USB DFU firmware loader that RoborunPlus starts after "%dfu" puts the sensor
-// in DFU mode (Roborun.3.vb btnUpdateFirmwareUSB_Click: "-uid <n> [-fid <firmware id>]").
+// in DFU mode (Roborun.EventHandlers.vb btnUpdateFirmwareUSB_Click: "-uid <n> [-fid <firmware id>]").
 // No USB device can be driven here: it prints what it was asked and exits.
 using System;
 
