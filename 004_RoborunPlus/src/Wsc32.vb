@@ -140,7 +140,7 @@ Module wsc32
 
     Declare Function SioDSR Lib "WSC32.DLL" (ByVal Port As Integer) As Integer
 
-    Declare Function SioDTR Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Char_Renamed As Integer) As Integer
+    Declare Function SioDTR Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Cmd As Integer) As Integer
 
     Declare Function SioEvent Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Mask As Integer) As Integer
 
@@ -166,9 +166,9 @@ Module wsc32
 
     Declare Function SioMessage Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Handle As Integer, ByVal MsgCode As Integer, ByVal Mask As Integer) As Integer
 
-    Declare Function SioParms Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Code1 As Integer, ByVal Code2 As Integer, ByVal Code3 As Integer) As Integer
+    Declare Function SioParms Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Parity As Integer, ByVal StopBits As Integer, ByVal WordLength As Integer) As Integer
 
-    Declare Function SioPutc Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Char_Renamed As Integer) As Integer
+    Declare Function SioPutc Lib "WSC32.DLL" (ByVal Port As Integer, ByVal CharCode As Integer) As Integer
 
     Declare Ansi Function SioPuts Lib "WSC32.DLL" (ByVal Port As Integer, ByRef Buffer As String, ByVal Size As Integer) As Integer
 
@@ -178,7 +178,7 @@ Module wsc32
 
     Declare Function SioRI Lib "WSC32.DLL" (ByVal Port As Integer) As Integer
 
-    Declare Function SioRTS Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Char_Renamed As Integer) As Integer
+    Declare Function SioRTS Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Cmd As Integer) As Integer
 
     Declare Function SioRxClear Lib "WSC32.DLL" (ByVal Port As Integer) As Integer
 
@@ -194,7 +194,7 @@ Module wsc32
 
     Declare Function SioTxQue Lib "WSC32.DLL" (ByVal Port As Integer) As Integer
 
-    Declare Function SioUnGetc Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Char_Renamed As Integer) As Integer
+    Declare Function SioUnGetc Lib "WSC32.DLL" (ByVal Port As Integer, ByVal CharCode As Integer) As Integer
 
     Declare Ansi Function SioWinError Lib "WSC32.DLL" (ByRef Buffer As String, ByVal Size As Integer) As Integer
 
