@@ -140,8 +140,8 @@ Public Class frmUpdateLogic
         End If
 
         ' Check if a file selected by user
-        Dim fileSelected As Boolean = System.String.IsNullOrEmpty(txtFilePath.Text.Trim())
-        If fileSelected = True Then
+        Dim noFileSelected As Boolean = System.String.IsNullOrEmpty(txtFilePath.Text.Trim())
+        If noFileSelected = True Then
             If SelectFile() = False Then ' User canceled select file process
                 Exit Sub
             Else
@@ -232,7 +232,7 @@ Public Class frmUpdateLogic
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub bkgwUpdateFirmware_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles worker.DoWork
+    Private Sub worker_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles worker.DoWork
 
         ' Set on the worker thread, so it becomes true only once DoWork starts, not at
         ' RunWorkerAsync.
@@ -299,7 +299,7 @@ Public Class frmUpdateLogic
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub bkgwUpdateFirmware_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles worker.ProgressChanged
+    Private Sub worker_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles worker.ProgressChanged
         ' Get data from user state object
         If TypeOf e.UserState Is String Then
             ' Only string states are logged; anything else is ignored.
@@ -314,7 +314,7 @@ Public Class frmUpdateLogic
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub bkgwUpdateFirmware_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles worker.RunWorkerCompleted
+    Private Sub worker_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles worker.RunWorkerCompleted
         ' Controls come back whether the run succeeded, failed or was cancelled.
         EnableControls(True)
 
