@@ -33,42 +33,41 @@ Public Class TrackIndicator
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
 
-        Dim buff = Buffer.ToList
         Dim g As Graphics = e.Graphics
         ' A 40-pixel strip centred across the control. Height minus 1 keeps the bottom border
         ' inside the control.
         Dim r As New RectangleF(0, 0, 40, Me.Height - 1)
         r.X = (Me.Width - r.Width) / 2
 
-        Dim r1 As New RectangleF(r.X + 15, r.Y, 10, r.Height)
-        Dim r0 As New RectangleF(r.X + 5, r.Y, 5, r.Height)
-        Dim r2 As New RectangleF(r.X + 30, r.Y, 5, r.Height)
+        Dim centreColumn As New RectangleF(r.X + 15, r.Y, 10, r.Height)
+        Dim leftColumn As New RectangleF(r.X + 5, r.Y, 5, r.Height)
+        Dim rightColumn As New RectangleF(r.X + 30, r.Y, 5, r.Height)
 
 
         ' Pixel height of one sample. For example, height 320 and Speed 1 gives 5 pixels, so about
         ' 64 samples fill the strip. Older samples stay buffered but are not drawn.
-        Dim step1 As Single = (Speed * r1.Height) / 64
+        Dim sampleHeight As Single = (Speed * centreColumn.Height) / 64
 
-        Dim lastBottom As Single = r1.Bottom
+        Dim lastBottom As Single = centreColumn.Bottom
 
         ' Samples stack upward from the bottom edge in reverse buffer order. Drawing stops once
         ' the strip is full.
         For Each bits In Buffer.Reverse
-            Dim curTop = lastBottom - step1
+            Dim curTop = lastBottom - sampleHeight
 
             ' Bit 2 fills the centre column, bit 4 the left one and bit 8 the right one.
             If (bits And 2) = 2 Then
-                Dim fillR1 As New RectangleF(r1.X, curTop, r1.Width, step1)
-                g.FillRectangle(Brushes.Brown, fillR1)
+                Dim fillCentre As New RectangleF(centreColumn.X, curTop, centreColumn.Width, sampleHeight)
+                g.FillRectangle(Brushes.Brown, fillCentre)
             End If
 
             If ((bits And 4) = 4) Then
-                Dim fillR0 As New RectangleF(r0.X, curTop, r0.Width, step1)
-                g.FillRectangle(Brushes.LightSkyBlue, fillR0)
+                Dim fillLeft As New RectangleF(leftColumn.X, curTop, leftColumn.Width, sampleHeight)
+                g.FillRectangle(Brushes.LightSkyBlue, fillLeft)
             End If
             If ((bits And 8) = 8) Then
-                Dim fillR2 As New RectangleF(r2.X, curTop, r2.Width, step1)
-                g.FillRectangle(Brushes.LightSkyBlue, fillR2)
+                Dim fillRight As New RectangleF(rightColumn.X, curTop, rightColumn.Width, sampleHeight)
+                g.FillRectangle(Brushes.LightSkyBlue, fillRight)
             End If
 
             lastBottom = curTop
