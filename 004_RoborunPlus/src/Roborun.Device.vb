@@ -33,27 +33,27 @@ Partial Public Class Roborun
       ' Warnings appear only when online and when the detected control board differs from the last
       ' one, so detecting the same sensor again does not repeat them.
       If Not chkWorkOffline.Checked AndAlso controlBoard <> UnknownBoard AndAlso controlBoard <> lastControlBoard Then
-         Dim selection As String = ""
+         Dim warnings As String = ""
          If controlBoardUnknown AndAlso powerBoardUnknown Then
-            selection = "Control and Power Units not recognized"
+            warnings = "Control and Power Units not recognized"
          Else
             If controlBoardUnknown Then
-               selection &= "Control unit not recognized" & vbNewLine
+               warnings &= "Control unit not recognized" & vbNewLine
             Else
                If Not controlBoardConfigExists Then
-                  selection &= "Control unit configuration menu file is missing" & vbNewLine
+                  warnings &= "Control unit configuration menu file is missing" & vbNewLine
                End If
             End If
             If powerBoardUnknown Then
-               selection &= "Power unit not recognized" & vbNewLine
+               warnings &= "Power unit not recognized" & vbNewLine
             Else
                If Not powerBoardConfigExists Then
-                  selection &= "Power unit configuration menu file is missing" & vbNewLine
+                  warnings &= "Power unit configuration menu file is missing" & vbNewLine
                End If
             End If
          End If
-         If selection <> "" Then
-            ShowControllerFound(selection, MessageBoxButtons.OK)
+         If warnings <> "" Then
+            ShowControllerFound(warnings, MessageBoxButtons.OK)
          End If
       End If
    
