@@ -203,7 +203,7 @@ Partial Public Class Roborun
         Dim fid As String = lblFID.Text
         ' The prefix match here is case-sensitive. Spaces become underscores so the ID stays a
         ' single command-line argument, e.g. "A B" becomes "A_B".
-        If fid.StartsWith(firmwarePrefix) Then fid = fid.Substring(firmwarePrefix.Count).Replace(" ", "_")
+        If fid.StartsWith(firmwarePrefix) Then fid = fid.Substring(firmwarePrefix.Length).Replace(" ", "_")
         If Not String.IsNullOrWhiteSpace(fid) Then
             proc.StartInfo.Arguments &= " -fid " & fid
         End If
@@ -508,7 +508,7 @@ Partial Public Class Roborun
         End If
     End Sub
 
-    Private Function GetRemoteNode() As String
+    Private Function GetRemoteNode() As Integer
         ' Request the node list
         SendCommand("?CL")
 
@@ -517,9 +517,9 @@ Partial Public Class Roborun
 
         ' Show the form to select the node
         If dlgSelectNode.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
-            Return CType(-1, String)
+            Return -1
         Else
-            Return CType(dlgSelectNode.SelectedNode, String)
+            Return dlgSelectNode.SelectedNode
         End If
 
     End Function
@@ -666,11 +666,11 @@ Partial Public Class Roborun
         End If
 
         Dim commands As New List(Of String)
-        Dim header() As String = IO.File.ReadAllLines(dlgLoad.FileName)
+        Dim fileLines() As String = IO.File.ReadAllLines(dlgLoad.FileName)
         Dim text = "Downloading code to device..."
         Dim res As Windows.Forms.DialogResult
 
-        For Each line In header
+        For Each line In fileLines
             commands.Add(line)
         Next line
 
