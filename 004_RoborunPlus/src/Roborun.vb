@@ -26,7 +26,7 @@ Partial Public Class Roborun
     Private Const firmwarePrefix As String = "Firmware: "
     Private isFormClosed As Boolean = False
     ' The device emulator Form1_Load opens on the IP700 machine; it goes when RoborunPlus closes.
-    Private ef As RenriRel.DeviceEmulator.EmulatorForm
+    Private emulatorForm As RenriRel.DeviceEmulator.EmulatorForm
 
     Private isUpdatingFirmware As Boolean = False
 
@@ -435,8 +435,8 @@ Partial Public Class Roborun
 
         If My.Computer.Name.ToUpper = "IP700" Then
 
-            ef = New RenriRel.DeviceEmulator.EmulatorForm()
-            ef.Show()
+            emulatorForm = New RenriRel.DeviceEmulator.EmulatorForm()
+            emulatorForm.Show()
 
         End If
 
@@ -449,7 +449,7 @@ Partial Public Class Roborun
         isFormClosed = True
         SaveSettings()
         device.Disconnect()
-        If ef IsNot Nothing Then ef.Dispose()
+        If emulatorForm IsNot Nothing Then emulatorForm.Dispose()
 
     End Sub
 
