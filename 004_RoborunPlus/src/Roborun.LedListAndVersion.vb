@@ -61,7 +61,7 @@ End Class
         ''' </summary>
         Public Shared SubVersion As String = ""
 
-        Public Shared Function GetVersionString() As Object
+        Public Shared Function GetVersionString() As String
             Dim ver As Version = Assembly.GetAssembly(GetType(VersionInfo)).GetName().Version
             ' The build number counts days from the start of 2000. Build 100 gives the day 100
             ' days after that start.
