@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
 # Starts RoborunPlus under Mono. With --emulator it first links /dev/ttyS90 and /dev/ttyS91 with the
 # null-modem stand-in and runs under the machine name IP700, so RoborunPlus opens the 001 device
-# emulator itself (Form1_Load) and finds it through discovery. Needs root for /dev and unshare.
+# emulator itself (Roborun_Load) and finds it through discovery. Needs root for /dev and unshare.
 cd "$(dirname "$0")"
 exe=004_RoborunPlus/src/bin/Debug/net48/RoborunPlus.exe
 [ -f "$exe" ] || dotnet build 004_RoborunPlus/src/RoborunPlus.vbproj -nologo -v q || exit 1

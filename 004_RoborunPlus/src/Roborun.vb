@@ -25,7 +25,7 @@ Partial Public Class Roborun
     ''' </summary>
     Private Const firmwarePrefix As String = "Firmware: "
     Private isFormClosed As Boolean = False
-    ' The device emulator Form1_Load opens on the IP700 machine; it goes when RoborunPlus closes.
+    ' The device emulator Roborun_Load opens on the IP700 machine; it goes when RoborunPlus closes.
     Private emulatorForm As RenriRel.DeviceEmulator.EmulatorForm
 
     Private isUpdatingFirmware As Boolean = False
@@ -151,7 +151,7 @@ Partial Public Class Roborun
 
     ''' <summary>
     ''' Nothing gives an empty dictionary, never Nothing. A malformed string throws when assigned to
-    ''' ConnectionString, and Form1_Load's settings-reset prompt then handles it.
+    ''' ConnectionString, and Roborun_Load's settings-reset prompt then handles it.
     ''' </summary>
     Private Function Deserialize(ByVal data As String) As Specialized.StringDictionary
         Dim sdict = New Specialized.StringDictionary
@@ -209,7 +209,7 @@ Partial Public Class Roborun
             My.Settings.Save()
         End If
 
-        ' The saved index can point past the tab count because the constructor and Form1_Load
+        ' The saved index can point past the tab count because the constructor and Roborun_Load
         ' remove tabs, so it falls back to the first tab.
         If My.Settings.StatupTabPage < tabMain.TabCount Then
             tabMain.SelectedIndex = My.Settings.StatupTabPage
@@ -370,7 +370,7 @@ Partial Public Class Roborun
 
 #Region "My App"
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub Roborun_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         tabMain.TabPages.Remove(TabTuning)
 
         lblPortsList.Text = ""
@@ -442,7 +442,7 @@ Partial Public Class Roborun
 
     End Sub
 
-    Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub Roborun_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
         ' This is set before Disconnect, so an unplug event raised while closing skips the label
         ' updates and the lost-sensor dialog.
